@@ -1,0 +1,60 @@
+Partial Class frmAdressManager
+    Inherits C1.Win.C1Ribbon.C1RibbonForm
+
+    Friend WithEvents cmbTypBezeichnung As C1.Win.C1List.C1Combo
+    Friend WithEvents ListBoxZusAdress As System.Windows.Forms.ListBox
+    Friend WithEvents GroupBox12 As System.Windows.Forms.GroupBox
+    Friend WithEvents txtZGebdat As System.Windows.Forms.TextBox
+    Friend WithEvents chkZEinzug As System.Windows.Forms.CheckBox
+    Friend WithEvents txtZSteuerNr As System.Windows.Forms.TextBox
+    Friend WithEvents Label56 As System.Windows.Forms.Label
+    Friend WithEvents txtZKonto As System.Windows.Forms.TextBox
+    Friend WithEvents Label57 As System.Windows.Forms.Label
+    Friend WithEvents cmbZBank As C1.Win.C1List.C1Combo
+    Friend WithEvents Label58 As System.Windows.Forms.Label
+    Friend WithEvents cmbZBLZ As C1.Win.C1List.C1Combo
+    Friend WithEvents Label59 As System.Windows.Forms.Label
+    Friend WithEvents cmbZBriefanrede As C1.Win.C1List.C1Combo
+    Friend WithEvents txtZHinweis As System.Windows.Forms.TextBox
+    Friend WithEvents Label60 As System.Windows.Forms.Label
+    Friend WithEvents Label61 As System.Windows.Forms.Label
+    Friend WithEvents Label62 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox10 As System.Windows.Forms.GroupBox
+    Friend WithEvents txtZInternet As System.Windows.Forms.TextBox
+    Friend WithEvents txtZMail As System.Windows.Forms.TextBox
+    Friend WithEvents txtZMobil As System.Windows.Forms.TextBox
+    Friend WithEvents txtZTelefax As System.Windows.Forms.TextBox
+    Friend WithEvents txtZTelefon2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtZTelefon1 As System.Windows.Forms.TextBox
+    Friend WithEvents txtZAnsprech As System.Windows.Forms.TextBox
+    Friend WithEvents Label49 As System.Windows.Forms.Label
+    Friend WithEvents Label50 As System.Windows.Forms.Label
+    Friend WithEvents Label51 As System.Windows.Forms.Label
+    Friend WithEvents Label52 As System.Windows.Forms.Label
+    Friend WithEvents Label53 As System.Windows.Forms.Label
+    Friend WithEvents Label54 As System.Windows.Forms.Label
+    Friend WithEvents Label55 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox9 As System.Windows.Forms.GroupBox
+    Friend WithEvents cmbZBezeichnung As C1.Win.C1List.C1Combo
+    Friend WithEvents cmbZPLZ As C1.Win.C1List.C1Combo
+    Friend WithEvents cmbZOrt As C1.Win.C1List.C1Combo
+    Friend WithEvents Label43 As System.Windows.Forms.Label
+    Friend WithEvents txtZStrasse As System.Windows.Forms.TextBox
+    Friend WithEvents txtZName2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtZName1 As System.Windows.Forms.TextBox
+    Friend WithEvents Label44 As System.Windows.Forms.Label
+    Friend WithEvents Label45 As System.Windows.Forms.Label
+    Friend WithEvents Label46 As System.Windows.Forms.Label
+    Friend WithEvents Label47 As System.Windows.Forms.Label
+    Friend WithEvents Label48 As System.Windows.Forms.Label
+    Friend WithEvents PanelZusListBox As System.Windows.Forms.Panel
+    Friend WithEvents PanelSBMain As System.Windows.Forms.Panel
+    Friend WithEvents PanelZusMain As System.Windows.Forms.Panel
+    Friend WithEvents PanelLangText As System.Windows.Forms.Panel
+    Friend WithEvents PanelLangTextZus As System.Windows.Forms.Panel
+    Friend WithEvents HScrollBarAK As System.Windows.Forms.HScrollBar
+    Friend WithEvents HScrollBarZus As System.Windows.Forms.HScrollBar
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+
+End Class

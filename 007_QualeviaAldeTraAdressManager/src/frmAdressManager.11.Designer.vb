@@ -1,0 +1,50 @@
+Partial Class frmAdressManager
+    Inherits C1.Win.C1Ribbon.C1RibbonForm
+
+    Friend WithEvents Label12 As Label
+    Friend WithEvents Label11 As Label
+    Friend WithEvents Label10 As Label
+    Friend WithEvents Label9 As Label
+    Friend WithEvents Label8 As Label
+    Friend WithEvents TextBox_SB_INet As TextBox
+    Friend WithEvents TextBox_SB_EMail As TextBox
+    Friend WithEvents TextBox_SB_Mobil As TextBox
+    Friend WithEvents TextBox_SB_Telefax As TextBox
+    Friend WithEvents TextBox_SB_Telefon2 As TextBox
+    Friend WithEvents TextBox_SB_Telefon1 As TextBox
+    Friend WithEvents Label7 As Label
+    Friend WithEvents GroupBox1 As GroupBox
+    Friend WithEvents cmbSB_Abteilung As C1.Win.C1List.C1Combo
+    Friend WithEvents cmbSB_Titel As C1.Win.C1List.C1Combo
+    Friend WithEvents cmbSB_PLZ As C1.Win.C1List.C1Combo
+    Friend WithEvents cmbSB_Ort As C1.Win.C1List.C1Combo
+    Friend WithEvents Label1 As Label
+    Friend WithEvents CheckBox_SB_GleicheAdresse As CheckBox
+    Friend WithEvents CheckBox_SB_AktSB As CheckBox
+    Friend WithEvents CheckBox_SB_Ansprechpartner As CheckBox
+    Friend WithEvents TextBox_SB_Name As TextBox
+    Friend WithEvents TextBox_SB_Strasse As TextBox
+    Friend WithEvents Label6 As Label
+    Friend WithEvents Label2 As Label
+    Friend WithEvents Label3 As Label
+    Friend WithEvents Label5 As Label
+    Friend WithEvents Label4 As Label
+    Friend WithEvents GroupBox3 As GroupBox
+    Friend WithEvents TextBox_SB_GebDat As TextBox
+    Friend WithEvents TextBox_SB_BemerkungHoch As TextBox
+    Friend WithEvents cmbSB_Briefanrede As C1.Win.C1List.C1Combo
+    Friend WithEvents dtpSB_GebDat As C1.Win.C1Input.C1DateEdit
+    Friend WithEvents TextBox_SB_Hinweis As TextBox
+    Friend WithEvents Label15 As Label
+    Friend WithEvents Label14 As Label
+    Friend WithEvents Label13 As Label
+    Friend WithEvents ListBoxSB As ListBox
+    Friend WithEvents PanelSizerHelp As Panel
+    Friend WithEvents Label64 As Label
+    Friend WithEvents tBox_IBAN As TextBox
+    Friend WithEvents Label63 As Label
+    Friend WithEvents Label66 As Label
+    Friend WithEvents txtZIBAN As TextBox
+    Friend WithEvents Label65 As Label
+    Friend WithEvents cBox_BIC As C1.Win.C1List.C1Combo
+End Class

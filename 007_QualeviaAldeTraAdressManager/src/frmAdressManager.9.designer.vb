@@ -1,0 +1,51 @@
+Partial Class frmAdressManager
+    Inherits C1.Win.C1Ribbon.C1RibbonForm
+
+    Friend WithEvents RibbonGroup_Adresse As C1.Win.C1Ribbon.RibbonGroup
+    Friend WithEvents RibbonButton_Take As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents RibbonButton_TakeExit As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents RibbonToggleButton_AnsichtAdresse As C1.Win.C1Ribbon.RibbonToggleButton
+    Friend WithEvents RibbonToggleButton_AnsichtSB As C1.Win.C1Ribbon.RibbonToggleButton
+    Friend WithEvents RibbonToggleButton_AnsichtKomplett As C1.Win.C1Ribbon.RibbonToggleButton
+    Friend WithEvents RibbonCheckBox_AdressenDetails As C1.Win.C1Ribbon.RibbonCheckBox
+    Friend WithEvents RibbonButton_FilterAus As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents RibbonGroup26 As C1.Win.C1Ribbon.RibbonGroup
+    Friend WithEvents RibbonButton_FilterRaus As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents RibbonButton_SBView As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents StatusWinPfad As C1.Win.C1Ribbon.RibbonLabel
+    Friend WithEvents StatusRecsCount As C1.Win.C1Ribbon.RibbonLabel
+    Friend WithEvents StatusSelectedCount As C1.Win.C1Ribbon.RibbonLabel
+    Friend WithEvents StatusDummy As C1.Win.C1Ribbon.RibbonLabel
+    Friend WithEvents TextBox_GebDat As TextBox
+    Friend WithEvents tBox_Feld4 As TextBox
+    Friend WithEvents LabelFeld4 As Label
+    Friend WithEvents tBox_Feld3 As TextBox
+    Friend WithEvents LabelFeld3 As Label
+    Friend WithEvents tBox_Feld2 As TextBox
+    Friend WithEvents LabelFeld2 As Label
+    Friend WithEvents tBox_Feld1 As TextBox
+    Friend WithEvents LabelFeld1 As Label
+    Friend WithEvents RibbonMenuKopieren As C1.Win.C1Ribbon.RibbonMenu
+    Friend WithEvents RibbonButton_Kopieren As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents RibbonButton_AnschriftKopieren As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents RibbonButton_SBAnschriftKopieren As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents LeseStatusAnzeige As C1.Win.C1Ribbon.RibbonLabel
+    Friend WithEvents FilterStatusAnzeige As C1.Win.C1Ribbon.RibbonLabel
+    Friend WithEvents RibbonButton_HierarchiebaumAktualisieren As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents RibbonButton_Speichern As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents rmnuRibbonMenuHelp As C1.Win.C1Ribbon.RibbonMenu
+    Friend WithEvents RibbonButtonHelpContents As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents RibbonSeparator8 As C1.Win.C1Ribbon.RibbonSeparator
+    Friend WithEvents RibbonButtonSoftwareServiceHelp As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents RibbonMenuQualeviaImInternet As C1.Win.C1Ribbon.RibbonMenu
+    Friend WithEvents RibbonButtonProduktInformationHelp As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents RibbonSeparator9 As C1.Win.C1Ribbon.RibbonSeparator
+    Friend WithEvents RibbonButtonKontakteHelp As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents RibbonButtonSchulungHelp As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents RibbonButtonOnlineBestellungHelp As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents RibbonSeparator10 As C1.Win.C1Ribbon.RibbonSeparator
+    Friend WithEvents RibbonButtonQualeviaHomepageHelp As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents RibbonSeparator11 As C1.Win.C1Ribbon.RibbonSeparator
+    Friend WithEvents RibbonButtonInfoAdressManager As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents PanelZus As Panel
+End Class

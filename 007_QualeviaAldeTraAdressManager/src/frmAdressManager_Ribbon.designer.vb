@@ -1,0 +1,50 @@
+Partial Class frmAdressManager
+    Inherits C1.Win.C1Ribbon.C1RibbonForm
+
+    Friend WithEvents RibbonSeparator4 As C1.Win.C1Ribbon.RibbonSeparator
+    Friend WithEvents RibbonButton_LangtextNachStichSuchen As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents RibbonMenu7 As C1.Win.C1Ribbon.RibbonMenu
+    Friend WithEvents RibbonButton_DatenfelderEinstellen As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents RibbonButton_Tabelleneinstellungen As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents RibbonButton_ErweiterteOptionen As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents RibbonButton_AutoAdrAbgleich As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents RibbonSeparator5 As C1.Win.C1Ribbon.RibbonSeparator
+    Friend WithEvents RibbonMenu8 As C1.Win.C1Ribbon.RibbonMenu
+    Friend WithEvents RibbonMenu9 As C1.Win.C1Ribbon.RibbonMenu
+    Friend WithEvents RibbonSeparator6 As C1.Win.C1Ribbon.RibbonSeparator
+    Friend WithEvents menuBtn_Exit As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents RibbonButton_Datenfelder As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents RibbonButton_TabelleEinstellen As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents RibbonButton_EnhancedOptions As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents RibbonButton_AutomaticAddressMatch As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents RibbonGroup5 As C1.Win.C1Ribbon.RibbonGroup
+    Friend WithEvents RibbonCheckBox_HierarchiebaumSortierung As C1.Win.C1Ribbon.RibbonCheckBox
+    Friend WithEvents RibbonSeparator7 As C1.Win.C1Ribbon.RibbonSeparator
+    Friend WithEvents RibbonButton_DatenfelderStellen As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents RibbonButton_TabellenStellen As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents RibbonGroup21 As C1.Win.C1Ribbon.RibbonGroup
+    Friend WithEvents RibbonButton_Aktualisieren As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents RibbonMenu10 As C1.Win.C1Ribbon.RibbonMenu
+    Friend WithEvents RibbonButton_HierarchieBack As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents RibbonButton_ErweiterteKonfi As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents RibbonGroup22 As C1.Win.C1Ribbon.RibbonGroup
+    Friend WithEvents RibbonButton_StartProjektOrg As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents RibbonGroup23 As C1.Win.C1Ribbon.RibbonGroup
+    Friend WithEvents RibbonGroup24 As C1.Win.C1Ribbon.RibbonGroup
+    Friend WithEvents RibbonButton_StartAVA As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents RibbonButton_StartKoMa As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents RibbonButton_StartRB As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents RibbonButton_StartKoPla As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents RibbonButton_StartProjKosAusw As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents RibbonButton_StartDokumanager As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents RibbonButton_StartDataNorm As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents RibbonButton_StartAdressen As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents RibbonButton_StartListGen As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents RibbonButton_StartStammtexte As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents RibbonButton_StartEleKat As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents RibbonButton_ZurueckStartMenu As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents RibbonButton_DummyTake As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents RibbonButton_DummyTakeExit As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents RibbonButton_DummyHierTree As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents RibbonGroup25 As C1.Win.C1Ribbon.RibbonGroup
+End Class
