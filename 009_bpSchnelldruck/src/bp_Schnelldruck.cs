@@ -67,24 +67,19 @@ namespace bp_Schnelldruck
 	[ClassInterface(ClassInterfaceType.None)]
 	[ComSourceInterfaces(typeof(__clsSchnelldruck))]
 	[TypeLibType(TypeLibTypeFlags.FAppObject | TypeLibTypeFlags.FCanCreate | TypeLibTypeFlags.FPreDeclId)]
-	[ComImport()]
-	public class clsSchnelldruckClass : _clsSchnelldruck, clsSchnelldruck, __clsSchnelldruck_Event
+	public partial class clsSchnelldruckClass : _clsSchnelldruck, clsSchnelldruck, __clsSchnelldruck_Event
 	{
 		[DispId(1610809358)]
-		[MethodImpl(MethodImplOptions.InternalCall)]
-		public virtual extern void StarteSchnelldruck([In][Out][Optional][DefaultParameterValue(true)] ref bool bMitVorschau);
+		public virtual void StarteSchnelldruck([In][Out][Optional][DefaultParameterValue(true)] ref bool bMitVorschau) => s.StarteSchnelldruck(ref bMitVorschau);
 
 		[DispId(1745027075)]
-		[MethodImpl(MethodImplOptions.InternalCall)]
 		[SpecialName]
-		public virtual extern void let_sTextNachFlex([In][MarshalAs(UnmanagedType.Struct)] object p0);
+		public virtual void let_sTextNachFlex([In][MarshalAs(UnmanagedType.Struct)] object p0) => s.sTextNachFlex = p0;
 
 		[DispId(1610809393)]
-		[MethodImpl(MethodImplOptions.InternalCall)]
-		public virtual extern bool JustForKPL_FlexGrid_Instantiate();
+		public virtual bool JustForKPL_FlexGrid_Instantiate() => s.JustForKPL_FlexGrid_Instantiate();
 
 		[DispId(1610809394)]
-		[MethodImpl(MethodImplOptions.InternalCall)]
-		public virtual extern void Close_Schnelldruck();
+		public virtual void Close_Schnelldruck() => s.Close_Schnelldruck();
 	}
 }
