@@ -315,6 +315,7 @@ Public Class FilterTree : Inherits TreeView
         Dim rootNode As TreeNode = New TreeNode(Trt("Filter") & " " & Trt("nach") & " AS-Adressen")
         rootNode.Name = "AS_FILTERS"
         rootNode.ImageKey = "FILT_PERSON_AS" : rootNode.SelectedImageKey = "FILT_PERSON_AS"
+        rootNode.Tag = New ASadrFilter(Nothing)
 
         For Each AS_ADR As cAS_ADR In AS_ADRList
             ' Empty trade names are skipped. Each remaining row adds a node, so a repeated
@@ -536,7 +537,7 @@ Public Class FilterTree : Inherits TreeView
     Private Function IdentifyTreeNode(ByVal node As TreeNode) As NodeTypeEnum
         If node.Name = "SINGLE_FIELD_FILTERS" Then Return NodeTypeEnum.SFF_ROOT_NODE
         If node.Name = "MULTI_FIELD_FILTERS" Then Return NodeTypeEnum.MFF_ROOT_NODE
-        If node.Name = "AS_ADRESSEN" Then Return NodeTypeEnum.FIX_FILTER_NODE
+        If node.Name = "AS_FILTERS" Then Return NodeTypeEnum.FIX_FILTER_NODE
         If node.Name = "LANGTEXT_FILTERS" Then Return NodeTypeEnum.LT_PARENT_NODE
         If node.Parent IsNot Nothing Then
             If node.Parent.Name = "SINGLE_FIELD_FILTERS" Then Return NodeTypeEnum.SFF_PARENT_NODE
@@ -555,7 +556,7 @@ Public Class FilterTree : Inherits TreeView
 
     Private Sub ctxMenuItem_ApplyFilter(ByVal sender As Object, ByVal e As EventArgs)
         ' Langtext-Filter
-        If InStr((SelectedNode.Tag.ToString()), "tFilter") > 0 Then
+        If InStr((SelectedNode.Tag.ToString()), "tFilter_") > 0 Then
             OnFilterApplyLangtext(SelectedNode.Text.ToString())
         Else
             OnFilterApply(DirectCast(SelectedNode.Tag, cFilterBase))                     ' SelectedNode ist cFilter
