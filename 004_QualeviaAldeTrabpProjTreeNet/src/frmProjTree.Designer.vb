@@ -87,6 +87,7 @@ Partial Class frmProjTree
         'ImageList1
         '
         Me.ImageList1.ImageStream = CType(resources.GetObject("ImageList1.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        If Me.ImageList1.Images.Count = 0 Then Me.ImageList1.Images.AddStrip(New System.Drawing.Bitmap(16 * 18, 16)) ' blank images: the resx has no ImageStream (Mono can't write one)
         Me.ImageList1.TransparentColor = System.Drawing.Color.Magenta
         Me.ImageList1.Images.SetKeyName(0, "OpenFolder.png")
         Me.ImageList1.Images.SetKeyName(1, "Ordner@16px.png")
@@ -295,6 +296,7 @@ Partial Class frmProjTree
         'ImageList2
         '
         Me.ImageList2.ImageStream = CType(resources.GetObject("ImageList2.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        If Me.ImageList2.Images.Count = 0 Then Me.ImageList2.Images.AddStrip(New System.Drawing.Bitmap(16 * 144, 16)) ' blank images: the resx has no ImageStream (Mono can't write one)
         Me.ImageList2.TransparentColor = System.Drawing.Color.Transparent
         Me.ImageList2.Images.SetKeyName(0, "tree_aks")
         Me.ImageList2.Images.SetKeyName(1, "tree_custom")

@@ -86,13 +86,10 @@ Partial Public Class frmProjTree
     ''' <summary>
     ''' whatKindOfTree holds one of these codes, so each value must stay distinct.
     ''' </summary>
-    Const TREE_STRUKTUREN_MIT_PROJEKTEN As Int32 = 100
     Const TREE_PROJEKTE_ONLY As Int32 = 200
     Const TREE_PROJEKTE_MIT_KPL As Int32 = 300
     Const TREE_PROJEKTE_MIT_RB As Int32 = 400
     Const TREE_PROJEKTE_MIT_LV As Int32 = 500
-    Const TREE_PROJEKTE_MIT_AUFTRAG As Int32 = 600
-    Const TREE_PROJEKTE_MIT_AUFTRAG_ZAHLUNG As Int32 = 700
 
     Private WithEvents _SearchDialog As clsBPSearch = Nothing
 

@@ -380,7 +380,7 @@ Partial Public Class frmProjTree
         ' The flag is read before ReleaseComObject, because the COM object must not be used after
         ' it is released.
         Dim bSetBerechtInDic As Boolean = _clsCrePro.bSetBerechtigungenInDic
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(_clsCrePro)
+        If System.Runtime.InteropServices.Marshal.IsComObject(_clsCrePro) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(_clsCrePro)
 
         If lNewProId > 0 AndAlso bSetBerechtInDic Then
             Dim pro As New cBaseProjekt
