@@ -1200,7 +1200,7 @@ Friend Class DAL
             .StartImport(strAdrPath)
         End With
         If clss IsNot Nothing Then
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(clss)
+            If System.Runtime.InteropServices.Marshal.IsComObject(clss) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(clss)
             clss = Nothing
         End If
     End Sub
@@ -1228,7 +1228,7 @@ Friend Class DAL
             .StartEtikettendruck()
         End With
         If clss IsNot Nothing Then
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(clss)
+            If System.Runtime.InteropServices.Marshal.IsComObject(clss) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(clss)
             clss = Nothing
         End If
     End Sub
@@ -1262,7 +1262,7 @@ Friend Class DAL
             bAbbruch = False
         End With
         If clss IsNot Nothing Then
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(clss)
+            If System.Runtime.InteropServices.Marshal.IsComObject(clss) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(clss)
             clss = Nothing
         End If
     End Sub

@@ -1372,7 +1372,7 @@ Friend NotInheritable Class Logic
 
 #Region "procedure from cAdrsb"
 
-  Public Function SachbearbeiterSuchExist(ByVal locADNR As String, ByVal locSuchname As String, ByVal locADRColl As List(Of Allgemein.DB.SingleDBObj)) As Boolean
+  Public Function SachbearbeiterSuchExist(ByVal locADNR As String, ByVal locSuchname As String, ByVal locADRColl As List(Of Qualevia.Allgemein.DB.SingleDBObj)) As Boolean
 
     For Each adr As cBaseADR In locADRColl
 
@@ -1387,7 +1387,7 @@ Friend NotInheritable Class Logic
 
   End Function
 
-  Public Function AdrnrSuchExist(ByVal locADNR As String, ByVal locSuchname As String, ByVal locADRColl As List(Of Allgemein.DB.SingleDBObj)) As Boolean
+  Public Function AdrnrSuchExist(ByVal locADNR As String, ByVal locSuchname As String, ByVal locADRColl As List(Of Qualevia.Allgemein.DB.SingleDBObj)) As Boolean
     ' Wenn nach ADNR nicht gefunden worden ist.
     'dann nach ADNR suchen gehen !!!!
     'Bei Liste ist locADRColl = Nothing
@@ -1405,7 +1405,7 @@ Friend NotInheritable Class Logic
     Next
   End Function
 
-  Public Function GetMaxAdrNr(ByVal parAdrNr As Integer, ByVal parSuchname As String, ByVal locADRColl As List(Of Allgemein.DB.SingleDBObj), ByVal parADRPath As String) As Integer
+  Public Function GetMaxAdrNr(ByVal parAdrNr As Integer, ByVal parSuchname As String, ByVal locADRColl As List(Of Qualevia.Allgemein.DB.SingleDBObj), ByVal parADRPath As String) As Integer
     Dim adr As cBaseADR
     Dim adrnr As String
     Dim Suchname As String

@@ -313,7 +313,7 @@ L1:
         Finally
             ' Releasing the COM object in Finally frees it even when ShowExport throws.
             If Not oExport Is Nothing Then
-                Marshal.ReleaseComObject(oExport)
+                If Marshal.IsComObject(oExport) Then Marshal.ReleaseComObject(oExport)
                 oExport = Nothing
             End If
         End Try

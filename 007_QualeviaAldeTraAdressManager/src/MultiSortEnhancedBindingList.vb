@@ -83,10 +83,11 @@ Friend Class MultiSortEnhancedBindingList(Of T)
 
             If ListSortDescriptors.Count > 1 Then
                 For i = 1 To ListSortDescriptors.Count - 1
+                    Dim d As ListSortDescription = ListSortDescriptors(i) ' the lambdas run after the loop, so they must not read i
                     If ListSortDescriptors(i).SortDirection = ListSortDirection.Ascending Then
-                        sortedSequence = sortedSequence.ThenBy(Function(x) ListSortDescriptors(i).PropertyDescriptor.GetValue(x))
+                        sortedSequence = sortedSequence.ThenBy(Function(x) d.PropertyDescriptor.GetValue(x))
                     Else
-                        sortedSequence = sortedSequence.ThenByDescending(Function(x) ListSortDescriptors(i).PropertyDescriptor.GetValue(x))
+                        sortedSequence = sortedSequence.ThenByDescending(Function(x) d.PropertyDescriptor.GetValue(x))
                     End If
                 Next
             End If

@@ -70,8 +70,8 @@ Public Class ctrlHeHost
     ''' </summary>
     Private Sub briteRo_LostFocus(sender As Object, e As EventArgs)
         Dim m_oP As IOleInPlaceObject
-        m_oP = CType(DirectCast(sender, AxHost).GetOcx, IOleInPlaceObject)
-        m_oP.UIDeactivate()
+        m_oP = TryCast(DirectCast(sender, AxbpHE.Axbp_HE).GetOcx, IOleInPlaceObject)
+        If m_oP IsNot Nothing Then m_oP.UIDeactivate()
         RaiseEvent LostF(sender, e)
     End Sub
 

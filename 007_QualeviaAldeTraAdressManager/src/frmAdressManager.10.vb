@@ -25,17 +25,8 @@ Imports Qualevia.AldeTra.AdressManager.Common.CustomBusinessObjects
 Partial Public Class frmAdressManager
     Inherits C1.Win.C1Ribbon.C1RibbonForm
 
-    Public Property Modulkennung As String
 
     ' Übergabe-Parameter
-    Public Property Caption As String
-    Public Property AdressID As String
-    Public Property DatabasePath As String
-    Public Property ViewMode As String
-    ''' <summary>
-    ''' Filled from the fifth field of a STARTSHOW message.
-    ''' </summary>
-    Public Property SBIDwanted As String ' Nr. 3496
 
     Private Sub TextBox_SB_Name_LostFocus(sender As Object, e As EventArgs) Handles TextBox_SB_Name.LostFocus
 
@@ -250,7 +241,7 @@ Partial Public Class frmAdressManager
         bFlex_Filter = False
         SetStatusBarLabels()
         ' The post object is COM and is released explicitly once the notification is sent.
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(clsPost)
+        If System.Runtime.InteropServices.Marshal.IsComObject(clsPost) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(clsPost)
     End Sub
 
     Private Sub menuBtn_OpenOrigDB_Click(sender As Object, e As EventArgs) Handles menuBtn_OpenOrigDB.Click, RibbonButton_OpenOrigDB.Click
@@ -351,7 +342,7 @@ Partial Public Class frmAdressManager
             ' The COM object is released in Finally so it is freed even when the message call
             ' fails.
             If Not objBPMisc Is Nothing Then
-                Runtime.InteropServices.Marshal.ReleaseComObject(objBPMisc)
+                If Runtime.InteropServices.Marshal.IsComObject(objBPMisc) Then Runtime.InteropServices.Marshal.ReleaseComObject(objBPMisc)
             End If
             objBPMisc = Nothing
         End Try
@@ -397,7 +388,7 @@ Partial Public Class frmAdressManager
             ' is opened again only after conversion.
             objRestoreApp.RestoreADR()
             If objRestoreApp IsNot Nothing Then
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(objRestoreApp)
+                If System.Runtime.InteropServices.Marshal.IsComObject(objRestoreApp) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(objRestoreApp)
                 objRestoreApp = Nothing
             End If
             'Wird bei Zugriffstest konvertiert

@@ -7,9 +7,6 @@ Imports C1.Win.C1Ribbon
 Partial Public Class frmAdressManager
     Inherits C1.Win.C1Ribbon.C1RibbonForm
 
-    Public Property Modulkennung As String
-    Public Property Caption As String
-    Public Property ViewMode As String
 
     Private Sub RibbonButton_Take_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RibbonButton_Take.Click, RibbonButton_TakeExit.Click
         ' When IsDesignNET() is False, every failing statement in this handler is skipped and
@@ -84,7 +81,7 @@ Partial Public Class frmAdressManager
         clsPost.PostSend(CType(1, bp_Runtime.enumPOST_SenderType), "ADR", 0, bp_Runtime.enumPOST_ReceiverType.rt_Specified, "bp_DB_Path", 0, bp_Runtime.enumPOST_MessageType.mt_Command, 0, False, Modulkennung, "", DbPath.GetDbPath(DbPath.DatabaseEnum.AdressDatabase))
         clsPost.PostSend(bp_Runtime.enumPOST_SenderType.st_Adress, "ADR", 0, bp_Runtime.enumPOST_ReceiverType.rt_Specified, "bp_AddressWrapper", 0, bp_Runtime.enumPOST_MessageType.mt_Info, 0, False, Modulkennung, strSelIds, DbPath.GetDbPath(DbPath.DatabaseEnum.AdressDatabase))
         ' The COM object is released once both messages are sent.
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(clsPost)
+        If System.Runtime.InteropServices.Marshal.IsComObject(clsPost) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(clsPost)
 
         If ribTempBtn.Name = "RibbonButton_TakeExit" Then
             Me.Close()
@@ -331,7 +328,7 @@ Partial Public Class frmAdressManager
         ' poSend was created with New, so this branch always runs and the form is closed before
         ' the check below.
         If Not poSend Is Nothing Then
-            Runtime.InteropServices.Marshal.ReleaseComObject(poSend)
+            If Runtime.InteropServices.Marshal.IsComObject(poSend) Then Runtime.InteropServices.Marshal.ReleaseComObject(poSend)
             poSend = Nothing
             Me.Close()
         End If
@@ -425,7 +422,7 @@ Partial Public Class frmAdressManager
         MyBechFlex.Cols.Frozen = 0
 
         Try
-            Call C1FlexSchnelldruckNET(Me, MyBechFlex)
+            Call C1FlexSchnelldruckNET(Me, MyBechFlex, "", "", "")
         Catch ex As Exception
         Finally
             MyBechFlex.Cols.Frozen = lNeueFixierung
@@ -439,7 +436,7 @@ Partial Public Class frmAdressManager
         MyBechFlex.Cols.Frozen = 0
 
         Try
-            Call C1FlexSchnelldruckNET(Me, MyBechFlex)
+            Call C1FlexSchnelldruckNET(Me, MyBechFlex, "", "", "")
         Catch ex As Exception
         Finally
             MyBechFlex.Cols.Frozen = lNeueFixierung

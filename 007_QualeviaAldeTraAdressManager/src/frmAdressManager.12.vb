@@ -284,7 +284,7 @@ Partial Public Class frmAdressManager
                 ' index equals the SKZ number. For example, "A", "-X-", "" and "D" give y(1) = "A"
                 ' and y(4) = "D". Only SKZ1 and SKZ4 are then stored as defaults, because empty
                 ' and "-X-" entries are skipped.
-                Dim y As String() = Split(Chr(&H9E) & SKZtext, Chr(&H9E))
+                Dim y As String() = Strings.Split(Chr(&H9E) & SKZtext, Chr(&H9E))
                 For i As Integer = 1 To UBound(y)
                     If y(i) <> "" And y(i) <> "-X-" Then
                         ' Only the first four fields have default lists. Any further field is

@@ -116,7 +116,7 @@ Partial Public Class frmAdressManager
         oMisc.GoToWeb(bp_Runtime.enumWWW_Contact.enSoftwareService)
         If oMisc IsNot Nothing Then
             ' Releases the COM object right after use instead of waiting for garbage collection.
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(oMisc)
+            If System.Runtime.InteropServices.Marshal.IsComObject(oMisc) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(oMisc)
         End If
         oMisc = Nothing
     End Sub
@@ -127,7 +127,7 @@ Partial Public Class frmAdressManager
         oMisc = New bp_Runtime.bp_Misc
         oMisc.GoToWeb(bp_Runtime.enumWWW_Contact.enProductInfo)
         If oMisc IsNot Nothing Then
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(oMisc)
+            If System.Runtime.InteropServices.Marshal.IsComObject(oMisc) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(oMisc)
         End If
         oMisc = Nothing
     End Sub
@@ -137,7 +137,7 @@ Partial Public Class frmAdressManager
         oMisc = New bp_Runtime.bp_Misc
         oMisc.GoToWeb(bp_Runtime.enumWWW_Contact.enContact)
         If oMisc IsNot Nothing Then
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(oMisc)
+            If System.Runtime.InteropServices.Marshal.IsComObject(oMisc) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(oMisc)
         End If
         oMisc = Nothing
     End Sub
@@ -148,7 +148,7 @@ Partial Public Class frmAdressManager
         oMisc = New bp_Runtime.bp_Misc
         oMisc.GoToWeb(bp_Runtime.enumWWW_Contact.enSeminarDates)
         If oMisc IsNot Nothing Then
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(oMisc)
+            If System.Runtime.InteropServices.Marshal.IsComObject(oMisc) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(oMisc)
         End If
         oMisc = Nothing
     End Sub
@@ -159,7 +159,7 @@ Partial Public Class frmAdressManager
         oMisc = New bp_Runtime.bp_Misc
         oMisc.GoToWeb(bp_Runtime.enumWWW_Contact.enOnlineBestellung)
         If oMisc IsNot Nothing Then
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(oMisc)
+            If System.Runtime.InteropServices.Marshal.IsComObject(oMisc) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(oMisc)
         End If
         oMisc = Nothing
 
@@ -171,7 +171,7 @@ Partial Public Class frmAdressManager
         oMisc = New bp_Runtime.bp_Misc
         oMisc.GoToWeb(bp_Runtime.enumWWW_Contact.enWebsite)
         If oMisc IsNot Nothing Then
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(oMisc)
+            If System.Runtime.InteropServices.Marshal.IsComObject(oMisc) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(oMisc)
         End If
         oMisc = Nothing
     End Sub
@@ -458,7 +458,7 @@ Partial Public Class frmAdressManager
     End Sub
 
     Private Sub FillComboBox_Ort()
-        Dim dt As DataTable
+        Dim dt As IList
 
         dt = DAL.Fill_PLZ_Ort("ORT")
         cmbOrt.DataSource = dt
@@ -472,7 +472,7 @@ Partial Public Class frmAdressManager
     End Sub
 
     Private Sub FillComboBox_PLZ()
-        Dim dt As DataTable
+        Dim dt As IList
 
         dt = DAL.Fill_PLZ_Ort("PLZ")
         cmbPLZ.DataSource = dt
@@ -484,7 +484,7 @@ Partial Public Class frmAdressManager
     End Sub
 
     Private Sub FillComboBox_BLZ()
-        Dim dt As DataTable
+        Dim dt As IList
         dt = DAL.Fill_BLZ_Bank("BLZ")
         cBox_BLZ.DataSource = dt
         cBox_BLZ.Columns(0).Caption = Trt("BLZ")
@@ -495,7 +495,7 @@ Partial Public Class frmAdressManager
     End Sub
 
     Private Sub FillComboBox_BIC()
-        Dim dt As DataTable
+        Dim dt As IList
         dt = DAL.Fill_BLZ_Bank("BIC")
         cBox_BIC.DataSource = dt
         cBox_BIC.Columns(0).Caption = Trt("Bank")

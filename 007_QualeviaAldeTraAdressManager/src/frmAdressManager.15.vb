@@ -13,8 +13,6 @@ Partial Public Class frmAdressManager
 #Region "Delegaten"
 
     Private Delegate Sub SetTopMostDelegate(parDo10msXtimes As Integer)
-    Private Delegate Sub Start_TimerDelegate(parWhatToDo As String)
-    Private Delegate Sub PositioniereIdDelegate(Id As Integer)
     Private Delegate Sub ShowCaptionDelegate()
 
 #End Region
@@ -58,7 +56,7 @@ Partial Public Class frmAdressManager
 
     End Sub
 
-    Private Sub briteRo_ZusAdr_LostFocus() Handles TextBoxZName1.LostFocus
+    Private Sub briteRo_ZusAdr_LostFocus() Handles txtZName1.LostFocus
         SpeicherZusLangtextIfModified()
     End Sub
 #End Region

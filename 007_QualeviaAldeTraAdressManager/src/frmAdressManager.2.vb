@@ -9,7 +9,6 @@ Imports bp_Adressen_Import
 Imports bp_Etikettendruck
 Imports BpAsImportInterop
 Imports bp_Outlook
-Imports Interop.bp_AS_Import
 Imports bp_runtime
 Imports bp_Runtime.Language
 Imports System.Windows.Forms.VisualStyles.VisualStyleElement.Tab

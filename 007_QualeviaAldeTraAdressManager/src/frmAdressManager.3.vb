@@ -27,7 +27,7 @@ Partial Public Class frmAdressManager
         ' The grid starts drags by itself, but drops go only through the DragEnter and DragDrop
         ' handlers here.
         MyBechFlex.DragMode = DragModeEnum.AutomaticCopy
-        MyBechFlex.DropMode = DropModeEnum.Manual
+        MyBechFlex.DropMode = C1.Win.C1FlexGrid.DropModeEnum.Manual
     End Sub
 #End Region
 

@@ -5,7 +5,6 @@ Imports C1.Win.C1FlexGrid
 Imports BPCoreLib
 Imports SelectionModeEnum = C1.Win.C1FlexGrid.SelectionModeEnum
 Imports KeyEventArgs = System.Windows.Forms.KeyEventArgs
-Imports KeyEventHandler = System.Windows.Forms.KeyEventHandler
 Imports Qualevia.AldeTra.AdressCommon
 
 Partial Public Class frmAdressManager

@@ -28,7 +28,7 @@ Partial Class frmAdressManager
             ' Once a value starting with this prefix has been set, bNO_LIZ stays True, because
             ' this setter never resets it to False. A shorter value or Nothing simply fails the
             ' comparison.
-            If Left(strfModulkennung, 12) = "QUALEVIA_BIT" Then
+            If Strings.Left(strfModulkennung, 12) = "QUALEVIA_BIT" Then
                 bNO_LIZ = True
             End If
         End Set

@@ -391,10 +391,10 @@ Partial Public Class frmAdressManager
         oPost_Close.PostSend(bp_Runtime.enumPOST_SenderType.PSTSndProgram, "ADR", 0, bp_Runtime.enumPOST_ReceiverType.PSTReceiverTypModule, "ALLG", 0, bp_Runtime.enumPOST_MessageType.PSTMsgTypKeyword, _
                 0, False, sModul, "", oData, bp_Runtime.enumCLIP_StorageArea.CLIP_Shared, False, False)
         ' The post object is created only for this message and is released right after sending.
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(oPost_Close)
+        If System.Runtime.InteropServices.Marshal.IsComObject(oPost_Close) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(oPost_Close)
 
         If Not clsPost Is Nothing Then
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(clsPost)
+            If System.Runtime.InteropServices.Marshal.IsComObject(clsPost) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(clsPost)
             ' Setting the reference to Nothing after the release keeps a second pass through this
             ' code from releasing it again.
             clsPost = Nothing
@@ -404,7 +404,7 @@ Partial Public Class frmAdressManager
             ' The shared clip area is cleared while clsClip is still usable, before the COM object
             ' is released.
             clsClip.Clear(bp_Runtime.enumCLIP_DeleteArea.CLIP_Shared)
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(clsClip)
+            If System.Runtime.InteropServices.Marshal.IsComObject(clsClip) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(clsClip)
             clsClip = Nothing
         End If
 

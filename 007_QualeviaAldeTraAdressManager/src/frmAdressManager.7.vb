@@ -256,7 +256,7 @@ errExit:
             If Not TabEdit.SelectedTab Is TabPageKategorien Then TabEdit.SelectedTab = TabPageKategorien
 
             KatSelector.AddressID = adrID
-            KatSelector.KatSelectionMode = Components.KatView.frmKatSelect.KatSelectionModeEnum.LB
+            KatSelector.KatSelectionMode = Qualevia.AldeTra.AdressManager.Components.KatView.frmKatSelect.KatSelectionModeEnum.LB
 
             clsKatTree.Hauptkategorie = ""
             clsKatTree.Unterkategorie = ""
@@ -269,10 +269,10 @@ errExit:
                     adrID = CInt(MyBechFlex(clickedRow.Index, "ID"))
                     If clsKatTree.Unterkategorie.Length = 0 Then
 
-                        If clsKatTree.Hauptkategorie <> "" Then Components.KatView.cDbLogic.dbLogic.SetHauptKatForAdrID(adrID, clsKatTree.Hauptkategorie)
+                        If clsKatTree.Hauptkategorie <> "" Then Qualevia.AldeTra.AdressManager.Components.KatView.cDbLogic.dbLogic.SetHauptKatForAdrID(adrID, clsKatTree.Hauptkategorie)
                     Else
 
-                        If clsKatTree.Hauptkategorie <> "" AndAlso clsKatTree.Unterkategorie <> "" Then Components.KatView.cDbLogic.dbLogic.SetUnterKatForAdrID(adrID, clsKatTree.Hauptkategorie, clsKatTree.Unterkategorie)
+                        If clsKatTree.Hauptkategorie <> "" AndAlso clsKatTree.Unterkategorie <> "" Then Qualevia.AldeTra.AdressManager.Components.KatView.cDbLogic.dbLogic.SetUnterKatForAdrID(adrID, clsKatTree.Hauptkategorie, clsKatTree.Unterkategorie)
                     End If
                 Next
 
@@ -311,7 +311,7 @@ errExit:
                 For Each clickedRow In MyBechFlex.Rows.Selected
                     adrID = CInt(MyBechFlex(clickedRow.Index, "ID"))
 
-                    Components.KatView.cDbLogic.dbLogic.DeleteAllCategoriesForAdrID(adrID)
+                    Qualevia.AldeTra.AdressManager.Components.KatView.cDbLogic.dbLogic.DeleteAllCategoriesForAdrID(adrID)
                 Next
 
                 BindingSourceAdrSB_CurrentChanged(Nothing, Nothing)
@@ -348,7 +348,7 @@ errExit:
 
             For Each clickedRow In MyBechFlex.Rows.Selected
                 selAdrID = CInt(MyBechFlex(clickedRow.Index, "ID"))
-                Components.KatView.cDbLogic.dbLogic.SetUnterKatForAdrID(selAdrID, "LB", frmKatSelector.SelectedKAT)
+                Qualevia.AldeTra.AdressManager.Components.KatView.cDbLogic.dbLogic.SetUnterKatForAdrID(selAdrID, "LB", frmKatSelector.SelectedKAT)
             Next
             FilterTree1.KAT_Filter_Update()
 

@@ -194,7 +194,7 @@ Partial Public Class frmAdressManager
         ' object was created. Releasing here frees the COM object without waiting for garbage
         ' collection.
         If bp_Bu IsNot Nothing Then
-            Runtime.InteropServices.Marshal.ReleaseComObject(bp_Bu)
+            If Runtime.InteropServices.Marshal.IsComObject(bp_Bu) Then Runtime.InteropServices.Marshal.ReleaseComObject(bp_Bu)
             bp_Bu = Nothing
         End If
 
@@ -431,7 +431,7 @@ Partial Public Class frmAdressManager
             End If
 
             If myAdrImport IsNot Nothing Then
-                Runtime.InteropServices.Marshal.ReleaseComObject(myAdrImport)
+                If Runtime.InteropServices.Marshal.IsComObject(myAdrImport) Then Runtime.InteropServices.Marshal.ReleaseComObject(myAdrImport)
                 myAdrImport = Nothing
             End If
         End If

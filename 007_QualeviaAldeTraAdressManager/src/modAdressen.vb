@@ -598,9 +598,8 @@ MyErr:
     Public Function GetDPIFaktor() As Single
         Dim REG_HKY_CURRENT_USER As String = "HKCU\Control Panel\Desktop\WindowMetrics\AppliedDPI"
 
-        Dim WSH As Object = CreateObject("WScript.Shell", "")
         Dim dpi As Long
-        dpi = WSH.RegRead(REG_HKY_CURRENT_USER)
+        Using g As Graphics = Graphics.FromHwnd(IntPtr.Zero) : dpi = g.DpiX : End Using ' the screen's DPI, as AppliedDPI holds it
 
         ' 96 DPI is the 100% scaling base, so 144 gives 1.5. A missing registry value raises an
         ' error, and there is no handler here.
@@ -677,7 +676,7 @@ MyErr:
         Catch ex As Exception
         Finally
             If oJump IsNot Nothing Then
-                Marshal.ReleaseComObject(oJump)
+                If Marshal.IsComObject(oJump) Then Marshal.ReleaseComObject(oJump)
             End If
             oJump = Nothing
         End Try
