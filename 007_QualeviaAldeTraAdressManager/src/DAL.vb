@@ -1320,7 +1320,7 @@ Friend Class DAL
     ''' <param name="parIDList">Die ID-Liste der zu bearbeitenden Adressen</param>
     ''' <param name="parTargetPath">die Ziel -DB</param>
     ''' <param name="parSourcePath">die Quell-DB</param>
-    Public Sub CopySelectdedDataIntoDB(ByVal parIDList As String, parTargetPath As String, parSourcePath As String, NeuID As Integer)
+    Public Sub CopySelectdedDataIntoDB(ByVal parIDList As String, parTargetPath As String, parSourcePath As String, ByRef NeuID As Integer)
         Dim tmpPath As String
         Dim sSQL As String = ""
         Dim adrNr As String
@@ -1349,7 +1349,7 @@ Friend Class DAL
 
         colAdrNr_Add_SourceTableList = Fill_ADR_Address(parTargetPath, parSourcePath, parIDList)
         If parIDList = "" Then
-            Exit Sub
+            DbPath.ChangeDbPath(DbPath.DatabaseEnum.ADR, tmpPath) : Exit Sub
         End If
         sSQL = "SELECT * FROM ADR WHERE ID IN (" & parIDList & ")"
         Dim SList As List(Of Hashtable)
@@ -1426,6 +1426,8 @@ Friend Class DAL
         If colAdrNr_Existing_SourceTableListIDs IsNot Nothing Then
             If colAdrNr_Existing_SourceTableListIDs.Count > 0 Then
                 intAdrNr = GetNextUnassignedAdrNr(parTargetPath)
+                colADR = New Microsoft.VisualBasic.Collection
+                If csFilter_Add_AltIDs <> "" Then csFilter_Add_AltIDs = csFilter_Add_AltIDs & ","
 
                 'Iterate through all existing_Target List items 
                 For Each _ADR As cBaseADR In colAdrNr_Existing_SourceTableListIDs
@@ -1513,9 +1515,9 @@ L0:
         End If
         If NumericString12 = 1 Then
             If Val2Recieve Is Nothing Then
-                Val2Recieve = Convert.ToInt16(0)
+                Val2Recieve = Convert.ToInt32(0)
             Else
-                Val2Recieve = Convert.ToInt16(Val2Recieve)
+                Val2Recieve = Convert.ToInt32(Val2Recieve)
             End If
         ElseIf NumericString12 = 2 Then
             If Val2Recieve Is Nothing Then
@@ -1645,7 +1647,7 @@ L0:
                             'changes into parSourcePath
                             sSQL = "Select ID from ADR where TYPADRID =" & nLocTypADRID_Neu.ToString & " And Name1 = '" & locSUCNAME.Replace("'", "''") & "'"
                             nTypADRID = TryExecuting4Field(parTargetPath, sSQL, 0, "ID")
-                            If nTypADRID > 0 Then SaveLangtext(nTypADRID, myLangtext)
+                            If nTypADRID > 0 Then DbPath.ChangeDbPath(DbPath.DatabaseEnum.ADR, parTargetPath) : SaveLangtext(nTypADRID, myLangtext) : DbPath.ChangeDbPath(DbPath.DatabaseEnum.ADR, parSourcePath)
                         End If
                     End If
 

@@ -352,9 +352,9 @@ Friend NotInheritable Class Logic
 
 #Region "Mutter-Eigenschaften als Klasse- Instanz "
   Private Sub New()
-    _BindingSourceAdrSB = New BindingSource
-    _BindingSourceSB = New BindingSource
-    _BindingSourceZusAdr = New BindingSource
+    _BindingSourceAdrSB = New BindingSourceMitNeuPosition
+    _BindingSourceSB = New BindingSourceMitNeuPosition
+    _BindingSourceZusAdr = New BindingSourceMitNeuPosition
 
     BindingSourceAdrSB.AllowNew = True
     ' A type as DataSource gives the grid its columns before any data is loaded.
@@ -482,6 +482,7 @@ Friend NotInheritable Class Logic
     ' restored.
     If lastID Then bNoThreat4He = True
 
+    BindingSourceAdrSB.Position = 0 ' Mono: a position past the end of the next list breaks the bindings
     BindingSourceAdrSB.DataSource = BindingListAdrSbJoin
     ' Zusatzadressen are loaded only when the view has rows.
     If BindingListAdrSbJoin.Count > 0 Then
@@ -540,8 +541,10 @@ Friend NotInheritable Class Logic
 
     Dim lstSortProp As New List(Of ListSortDescription)
     Dim SortDesc As ListSortDescription
-    SortDesc = New ListSortDescription(DataSourceProperties(sSortString1), SortDirection)
-    lstSortProp.Add(SortDesc)
+    For Each sSortTeil As String In sSortString1.Split(","c) ' also a multi-level sort (frmMultiSort): "Name1 ASC, Ort DESC"
+      Dim w() As String = sSortTeil.Trim.Split(" "c)
+      lstSortProp.Add(New ListSortDescription(DataSourceProperties(w(0)), If(w.Length > 1 AndAlso w(1) = "DESC", ListSortDirection.Descending, SortDirection)))
+    Next
 
     If sSortString2 <> "" Then
       SortDesc = New ListSortDescription(DataSourceProperties(sSortString2), SortDirection)
@@ -953,7 +956,7 @@ Friend NotInheritable Class Logic
     End If
 
 
-    AddHandler changeTrackers(2).ChangeTrackingAction, AddressOf SB_Creation_Finalization_ChangeTrackingAction
+    AddHandler changeTrackers(1).ChangeTrackingAction, AddressOf SB_Creation_Finalization_ChangeTrackingAction
 
     If CurrentView = ViewEnum.AddressView Then
       AddHandler BindingSourceZusAdr.PositionChanged, AddressOf BindingSourceZusAdr_PositionChanged
@@ -1273,13 +1276,14 @@ Friend NotInheritable Class Logic
       Dim adr As String = DbPath.GetDbPath(DbPath.DatabaseEnum.ADR)
       ' The filter is refused unless the ADR path contains \ADRESSEN.BP3DB, compared
       ' case-insensitively; only this case returns False.
-      If InStr(UCase(adr), "\ADRESSEN.BP3DB") = 0 Then
+      If InStr(UCase(adr.Replace("/", "\")), "\ADRESSEN.BP3DB") = 0 Then ' Linux paths have "/"
         MsgBox(Trt("Dieser Filter kann nur in der original Adressdatei gesetzt werden"),
                MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "")
         Return False
       End If
     End If
     BindingListAdrSbJoin = DAL.Instance.GetListViewADR_Universal_Filter(ListADDRESS_UNI, e, sender, CurrentView)
+    BindingSourceAdrSB.Position = 0 ' Mono: a position past the end of the next list breaks the bindings
     BindingSourceAdrSB.DataSource = BindingListAdrSbJoin
     ' The filter is remembered only if no error occurred.
     If Err.Number = 0 Then
@@ -1304,6 +1308,7 @@ Friend NotInheritable Class Logic
     End If
 
     BindingListAdrSbJoin = DAL.Instance.GetListViewADR_Langtext_Filter(ListADDRESS_UNI, parIDList)
+    BindingSourceAdrSB.Position = 0 ' Mono: a position past the end of the next list breaks the bindings
     BindingSourceAdrSB.DataSource = BindingListAdrSbJoin
     Return True
   End Function

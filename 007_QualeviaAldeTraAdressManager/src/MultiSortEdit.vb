@@ -141,10 +141,11 @@ Partial Public Class MultiSortEdit
             ' column names may differ from the fields in the tree.
             frm.DataType = GetType(Common.CustomBusinessObjects.AdrSbJoin)
             If frm.ShowDialog = Windows.Forms.DialogResult.OK Then
-                ' The custom sort node gets the sort expression as its text and no key.
-                nd = myTreeView.Nodes("ROOT_NODE_CUSTOM_SORT").Nodes.Add(frm.SortDescriptionString)
+                ' The custom sort node gets the sort expression as its text and key (the click reports the key).
+                nd = myTreeView.Nodes("ROOT_NODE_CUSTOM_SORT").Nodes.Add(frm.SortDescriptionString, frm.SortDescriptionString)
                 frm.Tag = frm.SortDescriptionString
             Else
+                myTreeView.EndUpdate()
                 Exit Sub
             End If
         End Using

@@ -96,7 +96,7 @@ Partial Public Class frmAdressManager
             Dim intSBID As Integer = SB.SB_ID
 
             ' The box is ticked only when the selected SB is the address's current SB (AKT_SB_ID).
-            If SB.SB_ID = Logic.Instance.BindingSourceAdrSB.Current.AKT_SB_ID Then
+            If SB.SB_ID > 0 AndAlso SB.SB_ID = Logic.Instance.BindingSourceAdrSB.Current.AKT_SB_ID Then ' a new SB (0) is not the current one of an address without (0)
                 CheckBox_SB_AktSB.Checked = True
             Else
                 CheckBox_SB_AktSB.Checked = False

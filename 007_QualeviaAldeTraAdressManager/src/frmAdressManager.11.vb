@@ -112,10 +112,10 @@ Partial Public Class frmAdressManager
             clsClip = New bp_Runtime.bp_ClipClass
         End If
         If Not clsClip Is Nothing Then
-            ' If the public clip area holds "ADR", whole address records are pasted. Otherwise
+            ' If the address clip area holds "ADR", whole address records are pasted. Otherwise
             ' plain clipboard text goes into the current cell, only when data rows exist and the
             ' text is not empty.
-            If clsClip.GetData(bp_Runtime.enumCLIP_StorageArea.sa_Public) = "ADR" Then
+            If clsClip.GetData(bp_Runtime.enumCLIP_StorageArea.adress) = "ADR" Then
                 ctxMenuGrid_PasteGridRecords(sender, e)
             Else
                 If MyBechFlex.Rows.Count > 1 Then
@@ -195,7 +195,7 @@ Partial Public Class frmAdressManager
 
             ' Shell execution hands the mailto URI to the registered mail handler instead of
             ' starting a file.
-            System.Diagnostics.Process.Start(New ProcessStartInfo(strEmailaddress, strSubject) With {.UseShellExecute = True})
+            System.Diagnostics.Process.Start(ShellStartInfo(New ProcessStartInfo(strEmailaddress, strSubject) With {.UseShellExecute = True}))
         End If
     End Sub
 
@@ -414,7 +414,7 @@ Partial Public Class frmAdressManager
         Timer1.Start()
     End Sub
 
-    Private Sub RibbonButton_VorschauSchnelldruck_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RibbonButton_VorschauSchnelldruck.Click
+    Private Sub RibbonButton_VorschauSchnelldruck_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RibbonButton_VorschauSchnelldruck.Click, menuBtn_PreviewQuickPrint.Click
         Dim lNeueFixierung As Integer
         lNeueFixierung = MyBechFlex.Cols.Frozen
         ' Frozen columns are unfrozen for printing. Finally restores them even when printing

@@ -438,6 +438,7 @@ Partial Public Class frmAdressManager
         Me.RibbonGroup23.Text = "Extras"
         Me.RibbonButton_StartAdressen.LargeImage = CType(resources.GetObject("RibbonButton_StartAdressen.LargeImage"), System.Drawing.Image)
         Me.RibbonButton_StartAdressen.Name = "RibbonButton_StartAdressen"
+        Me.RibbonButton_StartAdressen.Tag = "ADR"
         Me.RibbonButton_StartAdressen.Text = "Adressen"
         Me.RibbonButton_StartAdressen.Visible = False
         Me.RibbonButton_StartListGen.LargeImage = CType(resources.GetObject("RibbonButton_StartListGen.LargeImage"), System.Drawing.Image)

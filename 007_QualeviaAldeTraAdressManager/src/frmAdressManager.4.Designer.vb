@@ -347,7 +347,7 @@ Partial Public Class frmAdressManager
         '
         'UcIBANPruef
         '
-        Me.UcIBANPruef.bIcon4Pruefung = false
+        Me.UcIBANPruef.bIcon4Pruefung = true
         Me.UcIBANPruef.Location = New System.Drawing.Point(279, 93)
         Me.UcIBANPruef.Margin = New System.Windows.Forms.Padding(4)
         Me.UcIBANPruef.Name = "UcIBANPruef"
@@ -386,7 +386,7 @@ Partial Public Class frmAdressManager
         '
         'UcZIBANpruef
         '
-        Me.UcZIBANpruef.bIcon4Pruefung = false
+        Me.UcZIBANpruef.bIcon4Pruefung = true
         Me.UcZIBANpruef.Location = New System.Drawing.Point(208, 165)
         Me.UcZIBANpruef.Margin = New System.Windows.Forms.Padding(4)
         Me.UcZIBANpruef.Name = "UcZIBANpruef"

@@ -346,7 +346,7 @@ Partial Public Class frmAdressManager
         ' If either long-text editor reports a change, the same save as the Speichern ribbon
         ' button runs, with the closing event's arguments passed on.
         If bLangtextModified = True Or bZusAdrLangtextModified = True Then
-            RibbonButtonSpeichern_Click(sender, e)
+            RibbonButton_Speichern_Click(sender, e)
         End If
         SaveSetting_FRMStartLocationSize()
         Dim lAktiv As Integer

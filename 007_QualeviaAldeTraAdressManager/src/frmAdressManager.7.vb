@@ -158,6 +158,7 @@ errExit:
                 adrID = CInt(MyBechFlex(clickedRow.Index, "ID"))
                 'Datenbasis Änderung
                 DAL.Instance.WriteColorItem2FarbKennung(adrID, CStr(clickedItem.Tag))
+                CType(clickedRow.DataSource, AdrSbJoin).Farbkennung = CStr(clickedItem.Tag)
             Next
         Else
             For Each clickedRow In MyBechFlex.Rows.Selected
@@ -179,6 +180,7 @@ errExit:
                 adrID = CInt(MyBechFlex(clickedRow.Index, "ID"))
                 'Datenbasis Änderung
                 DAL.Instance.WriteColorItem2FarbKennung(adrID, "")           'Farbe löschen
+                CType(clickedRow.DataSource, AdrSbJoin).Farbkennung = ""
             Next
         End If
     End Sub
@@ -221,6 +223,7 @@ errExit:
             adrID = CInt(MyBechFlex(clickedRow.Index, "ID"))
             'Datenbasis Änderung
             DAL.Instance.WriteColorItem2FarbKennung(adrID, FarbKennung)
+            CType(clickedRow.DataSource, AdrSbJoin).Farbkennung = FarbKennung ' the record too, so a redraw keeps the marker
         Next
     End Sub
 

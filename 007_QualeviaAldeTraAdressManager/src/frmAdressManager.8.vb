@@ -221,7 +221,7 @@ Partial Public Class frmAdressManager
                     RibbonToggleButton_AnsichtAdresse.Pressed = False
                     RibbonToggleButton_AnsichtSB.Pressed = False
                     RibbonButton_SBAnschriftKopieren.Enabled = False
-                    ' The complete view leaves ViewMode at its previous value.
+                    ViewMode = "3"
                     sBechFlexSchemaname = "AdressManager_ViewAdrSB"
                 Case Else
             End Select
@@ -310,7 +310,7 @@ Partial Public Class frmAdressManager
         lastSortName = e.SortString
         ' The sort string is used as a grid column name, and that column is scrolled to the left
         ' edge.
-        iFlexCol = MyBechFlex.Cols(e.SortString).Index
+        iFlexCol = MyBechFlex.Cols.IndexOf(Split(e.SortString)(0))
         MyBechFlex.LeftCol = iFlexCol  'Spalte je nach Sortierkriterium nach vorn rücken
 
         If MyBechFlex.Rows.Count > 1 Then

@@ -10,6 +10,8 @@ Partial Public Class frmAdressManager
         Logic.Instance.instForm = Me
         clsPost = New bp_Runtime.bp_PostClass
         AddHandler clsPost.PostReceive, AddressOf clsPost_PostReceive
+        Dim oPost As bp_Runtime.bp_Post = clsPost ' FormClosing only lets go of clsPost (a COM release): the receiver is detached here
+        AddHandler FormClosed, Sub() RemoveHandler oPost.PostReceive, AddressOf clsPost_PostReceive
 
         briteRo_LangTXT = New ctrlHeHost With {.Dock = DockStyle.Fill}
         PanelLangText.Controls.Add(briteRo_LangTXT)
@@ -48,12 +50,10 @@ Partial Public Class frmAdressManager
 
         ' The address view loads the addresses; then ViewMode "2" shows the contact persons and "3" the complete view
         ' (the values SwitchView sets and Take reads).
-        Dim sViewMode As String = ViewMode
-        For Each btnView As C1.Win.C1Ribbon.RibbonToggleButton In {RibbonToggleButton_ADRview, If(sViewMode = "2", RibbonToggleButton_SBview, If(sViewMode = "3", RibbonToggleButton_COMPLETEview, RibbonToggleButton_ADRview))}
+        For Each btnView As C1.Win.C1Ribbon.RibbonToggleButton In {RibbonToggleButton_ADRview, If(ViewMode = "2", RibbonToggleButton_SBview, If(ViewMode = "3", RibbonToggleButton_COMPLETEview, RibbonToggleButton_ADRview))}
             btnView.Pressed = True
             RibbonToggleButton_SwitchView(btnView, e)
         Next
-        ViewMode = sViewMode
         PositioniereId(CInt(Val(AdressID)))
         For i As Integer = 0 To Logic.Instance.BindingSourceSB.Count - 1
             If CStr(Logic.Instance.BindingSourceSB(i).SB_ID) = SBIDwanted Then Logic.Instance.BindingSourceSB.Position = i

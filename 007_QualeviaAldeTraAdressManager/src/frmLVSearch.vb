@@ -101,7 +101,7 @@ Public Class frmLVSearch
                             "WHERE (((LVAdr.AdrID)=" & adr_ID & ")) AND Projekt.ProNr = '" & pro_nr.Replace("'", "''") & "' AND LVHeader.LvNr = '" & lv_Nr.Replace("'", "''") & "'"
 
         ' Only the BieterID of the first matching row is used.
-        Dim bieterID As Long = Convert.ToInt32(DatabaseWrapper.Instance.ExecuteSelectSQL(DbPath.GetDbPath(DbPath.DatabaseEnum.Adressen), sql)(0).Item("BieterID"))
+        Dim bieterID As Long = Convert.ToInt32(DatabaseWrapper.Instance.ExecuteSelectSQL(DbPath.GetDbPath(DbPath.DatabaseEnum.Projekt), sql)(0).Item("BIETERID"))
 
         If bieterID >= 0 Then
             Dim args As String = "2 " & pro_nr & "__" & lv_Nr & " " & bieterID & " " & 0 ''0 für Bieter, 1 für AN

@@ -153,7 +153,7 @@ Public Class frmMehrfachAuswahlSuchKZ
         Next
         ' Hide instead of Close keeps the form and SKZtext readable by the caller after the dialog
         ' returns.
-        Me.Hide()
+        Me.DialogResult = DialogResult.OK ' ends ShowDialog hidden as Hide does; after Hide Mono leaves the other windows disabled
 
     End Sub
 

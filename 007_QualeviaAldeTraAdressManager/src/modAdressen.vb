@@ -672,7 +672,7 @@ MyErr:
         Try
             ' With the Framework default of shell execution, a URL opens in the default browser.
             ' Start errors are discarded without a message.
-            Process.Start(New ProcessStartInfo() With {.FileName = sWebSite, .WindowStyle = ProcessWindowStyle.Normal})
+            Process.Start(ShellStartInfo(New ProcessStartInfo() With {.FileName = sWebSite, .WindowStyle = ProcessWindowStyle.Normal}))
         Catch ex As Exception
         Finally
             If oJump IsNot Nothing Then

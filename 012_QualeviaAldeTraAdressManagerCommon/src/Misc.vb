@@ -56,9 +56,9 @@ Namespace Misc
         Public ReadOnly Property LVBezeichnung As String
         Public ReadOnly Property Anschreibedatum As Date?
         Public ReadOnly Property AngebotDatum As Date?
-        Public ReadOnly Property VergabeDatum As Date?
-        Public ReadOnly Property Aufsumme As Double
-        Public ReadOnly Property AufsummeReal As Double
+        Public Property VergabeDatum As Date?
+        Public Property Aufsumme As Double? ' these three are emptied in the grid for a bid or a contract
+        Public Property AufsummeReal As Double?
         Public ReadOnly Property Waehrung As String
         Public ReadOnly Property Kommentar As String
         Public ReadOnly Property BieterID As Integer

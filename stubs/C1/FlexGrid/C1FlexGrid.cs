@@ -89,7 +89,7 @@ namespace C1.Win.C1FlexGrid
             get => selectionMode;
             set
             {
-                if (selectionMode == SelectionModeEnum.ListBox && value != SelectionModeEnum.ListBox)
+                if (value != SelectionModeEnum.ListBox) // unmarks all rows, also those marked by code outside ListBox mode
                     foreach (var r in rows.list) r.selected = false;
                 selectionMode = value;
                 Invalidate();
@@ -277,18 +277,19 @@ namespace C1.Win.C1FlexGrid
         #endregion
 
         #region Binding
-        /// <summary>A BindingSource or a list of objects: a row per item, a column per public property.</summary>
+        /// <summary>A BindingSource or a list of objects: a row per item, a column per public property. A BindingSource is followed
+        /// through its CurrencyManager, as C1 binds: the rows are renewed before the BindingSource's own ListChanged subscribers run.</summary>
         public object DataSource
         {
             get => dataSource;
             set
             {
-                if (dataSource is BindingSource obs) { obs.ListChanged -= OnListChanged; obs.PositionChanged -= OnPositionChanged; }
+                if (dataSource is BindingSource obs) { obs.CurrencyManager.ListChanged -= OnListChanged; obs.PositionChanged -= OnPositionChanged; }
                 else if (DataList is IBindingList obl) obl.ListChanged -= OnListChanged;
                 if (dataSource != null) { foreach (var c in cols.list) c.prop = null; rows.Count = rows.Fixed; }
                 dataSource = value;
                 if (value == null) return;
-                if (value is BindingSource bs) { bs.ListChanged += OnListChanged; bs.PositionChanged += OnPositionChanged; }
+                if (value is BindingSource bs) { bs.CurrencyManager.ListChanged += OnListChanged; bs.PositionChanged += OnPositionChanged; }
                 else if (DataList is IBindingList bl) bl.ListChanged += OnListChanged;
                 LoadColumns();
                 LoadRows();

@@ -32,8 +32,7 @@ namespace C1.Win.C1FlexGrid
         public bool IsVisible => grid.IsRowShown(this);
         public bool Selected
         {
-            get => grid.SelectionMode == SelectionModeEnum.ListBox ? selected
-                : (grid.SelectionMode == SelectionModeEnum.Row || grid.SelectionMode == SelectionModeEnum.RowRange) && grid.Selection.IsValid
+            get => selected || (grid.SelectionMode == SelectionModeEnum.Row || grid.SelectionMode == SelectionModeEnum.RowRange) && grid.Selection.IsValid
                   && index >= grid.Selection.TopRow && index <= grid.Selection.BottomRow;
             set { selected = value; grid.Invalidate(); }
         }

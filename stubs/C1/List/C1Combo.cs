@@ -203,7 +203,8 @@ namespace C1.Win.C1List
             if (changed) RowChange?.Invoke(this, EventArgs.Empty);
         }
 
-        /// <summary>Typed text that equals a row's display value makes that row the current one.</summary>
+        /// <summary>Text that equals a row's display value makes that row the current one; typed text raises RowChange, text set
+        /// by code or a binding does not (a bank name shared by several rows would otherwise overwrite the BLZ and BIC bound beside it).</summary>
         protected override void OnTextChanged(EventArgs e)
         {
             base.OnTextChanged(e);
@@ -212,7 +213,7 @@ namespace C1.Win.C1List
             int r = FindStringExact(Text, 0, DisplayField);
             if (r < 0) return;
             row = r;
-            RowChange?.Invoke(this, EventArgs.Empty);
+            if (editor.Focused) RowChange?.Invoke(this, EventArgs.Empty);
         }
 
         void OnEditorKey(KeyEventArgs e)

@@ -1,7 +1,7 @@
 // Stand-in for the maker's COM server bp_BieterProj (order sums of bidders per project), created late-bound by
 // its ProgID: StartBieterProjSum sums Aufsumme of the LVs (LVAdr → LVHeader → Projekt of the project database
 // PROJEKT.BP3DB in the suite's ini folder "PROJEKT") of the addresses in sAdrIds, per project, and shows the sums.
-// bBeauftragt: only awarded LVs (Aufsumme > 0); sProjIds: only these project IDs.
+// bBeauftragt: only the contracts (the address is the LV's contractor: LVHeader.AuftragnehmerId = its BieterID); sProjIds: only these project IDs.
 using System;
 using System.IO;
 using System.Linq;
@@ -42,7 +42,7 @@ namespace bp_BieterProj
                 string sAdr = In(sAdrIds ?? "", "@a"), sPro = In(sProjIds ?? "", "@p");
                 if (sAdr == "") return;
                 cmd.CommandText = "SELECT Projekt.ProNr, SUM(Aufsumme) FROM LVAdr INNER JOIN LVHeader ON LVHeader.ID = LVAdr.LVID INNER JOIN Projekt ON Projekt.ID = LVHeader.ProjektID" +
-                    " WHERE LVAdr.AdrID IN (" + sAdr + ")" + (sPro == "" ? "" : " AND Projekt.ID IN (" + sPro + ")") + (bBeauftragt ? " AND Aufsumme > 0" : "") +
+                    " WHERE LVAdr.AdrID IN (" + sAdr + ")" + (sPro == "" ? "" : " AND Projekt.ID IN (" + sPro + ")") + (bBeauftragt ? " AND LVHeader.AuftragnehmerId = LVAdr.BieterID" : "") +
                     " GROUP BY Projekt.ProNr ORDER BY Projekt.ProNr";
                 using (var r = cmd.ExecuteReader())
                     while (r.Read())

@@ -23,7 +23,7 @@ namespace bp_Etikettendruck
         {
             var zeilen = new List<Dictionary<string, object>>();
             using (SqliteConnection con = Hilfe.Oeffnen(DB_Source, SqliteOpenMode.ReadOnly))
-                foreach (string paar in (IDList ?? "").Split((char)158).Where(s => s.Trim() != ""))
+                foreach (string paar in (IDList ?? "").Split(Microsoft.VisualBasic.Strings.Chr(158)).Where(s => s.Trim() != "")) // the caller's Chr(158): ANSI code page
                 {
                     string[] t = paar.Split(';');
                     using (var cmd = new SqliteCommand("SELECT ADR.*, SB.SB_Titel, SB.SB_Name FROM ADR LEFT JOIN SB ON SB.SB_ID = @sb WHERE ADR.ID = @id", con))

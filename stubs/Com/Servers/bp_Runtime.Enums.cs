@@ -8,8 +8,7 @@ namespace bp_Runtime
 
     public enum enumPOST_MessageType { PSTMsgTypKeyword = 0, mt_Command = 0, enumPostMsgTyp_Notification = 1, mt_Info = 1 }
 
-    /// <summary>adress and sa_Public are one area: copy writes the one, paste reads the other.</summary>
-    public enum enumCLIP_StorageArea { enumCLIP_STORAGEAREA_NULL = 0, CLIP_SINGLE = 1, CLIP_Shared = 2, adress = 3, sa_Public = 3 }
+    public enum enumCLIP_StorageArea { enumCLIP_STORAGEAREA_NULL = 0, CLIP_SINGLE = 1, CLIP_Shared = 2, adress = 3, sa_Public = 4 }
 
     /// <summary>Values equal those of enumCLIP_StorageArea: Clear(x) empties that area.</summary>
     public enum enumCLIP_DeleteArea { CLIP_Shared = 2, Address = 3 }

@@ -66,7 +66,7 @@ namespace bp_Runtime
         public void GoToWeb(enumWWW_Contact eContact)
         {
             string sUrl = "https://www.qualevia.example/" + Seiten[(int)eContact];
-            try { Process.Start(sUrl); }
+            try { Process.Start("xdg-open", "\"" + sUrl + "\""); } // the desktop's opener (Mono's shell start runs programs only)
             catch (Exception ex) { MessageBox.Show(sUrl + "\n" + ex.Message, "GoToWeb", MessageBoxButtons.OK, MessageBoxIcon.Exclamation); }
         }
     }

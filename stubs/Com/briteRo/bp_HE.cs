@@ -13,6 +13,9 @@ namespace briteRo.Ocx
         static readonly Encoding Bytes = Encoding.GetEncoding(28591);
         bool loading;
 
+        /// <summary>The handle is made on the creating thread, so that calls from other threads can be handed to it.</summary>
+        public bp_HE() => CreateHandle();
+
         /// <summary>The event sink that the host advised, as on the control's connection point.</summary>
         public __bp_HE Sink { get; set; }
         public string sDateiname { get; set; } = "";

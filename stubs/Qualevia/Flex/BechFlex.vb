@@ -24,10 +24,17 @@ Namespace Qualevia.AldeTra.Allgemein.BechFlex
                 Return MyBase.DataSource
             End Get
             Set(value As Object)
+                If TypeOf MyBase.DataSource Is BindingSource Then RemoveHandler CType(MyBase.DataSource, BindingSource).ListChanged, AddressOf SpaltenNeu
                 MyBase.DataSource = value
+                If TypeOf value Is BindingSource Then AddHandler CType(value, BindingSource).ListChanged, AddressOf SpaltenNeu
                 If value IsNot Nothing Then SchemaAnwenden()
             End Set
         End Property
+
+        ''' <summary>A new list in the bound BindingSource makes the grid build its columns anew: the schema is laid over them again.</summary>
+        Private Sub SpaltenNeu(sender As Object, e As System.ComponentModel.ListChangedEventArgs)
+            If e.ListChangedType >= System.ComponentModel.ListChangedType.PropertyDescriptorAdded Then SchemaAnwenden()
+        End Sub
 
         ''' <summary>Makes parSchema the grid's layout (the second argument, empty at every call, is not used).</summary>
         Public Sub BechFlexLoadSCHEMA(ByVal parSchema As String, ByVal parZusatz As String)

@@ -1,0 +1,30 @@
+Partial Friend NotInheritable Class Logic
+
+    ''' <summary>
+    ''' A BindingSource that behaves as .NET's does where Mono's differs and the code relies on it: AddNew makes the
+    ''' new item current, also in an empty list (AddNewADRrecord, AddNewSachbearbeiter, AddNewZusAdress), and
+    ''' CurrentChanged comes once per change (Mono raises it twice in a row; the second raise made the change trackers
+    ''' commit a new record early).
+    ''' </summary>
+    Private Class BindingSourceMitNeuPosition
+        Inherits BindingSource
+        Private bCurrentGemeldet As Boolean ' between the first and the second raise of a pair
+        Private oGemeldet As Object
+
+        Public Overrides Function AddNew() As Object
+            AddNew = MyBase.AddNew()
+            Position = IndexOf(AddNew)
+            If oGemeldet IsNot AddNew Then OnCurrentChanged(EventArgs.Empty) ' Mono moves onto the first item of an empty list silently
+        End Function
+
+        Protected Overrides Sub OnCurrentChanged(e As EventArgs)
+            If bCurrentGemeldet AndAlso Current Is oGemeldet Then
+                bCurrentGemeldet = False
+                Exit Sub
+            End If
+            bCurrentGemeldet = True
+            oGemeldet = Current
+            MyBase.OnCurrentChanged(e)
+        End Sub
+    End Class
+End Class
