@@ -54,6 +54,22 @@ Friend Module AdressManagerStart
         Application.DoEvents()
     End Sub
 
+    ''' <summary>Runs parJob and lets parAntwort answer every modal window it opens, else a click on its button
+    ''' parKnopf, else closing it.</summary>
+    Friend Sub Antworte(parJob As Action, Optional parKnopf As String = "", Optional parAntwort As Action(Of Form) = Nothing)
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each dlg As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal AndAlso x.Visible).ToList()
+                                   If parAntwort IsNot Nothing Then parAntwort(dlg) : Continue For
+                                   Dim b As Button = dlg.Controls.OfType(Of Button)().FirstOrDefault(Function(x) x.Text = parKnopf)
+                                   If b IsNot Nothing Then b.PerformClick() Else dlg.Close()
+                               Next
+                           End Sub
+        t.Start()
+        parJob()
+        t.Dispose()
+    End Sub
+
     Friend Sub Aktiviere(f As Form)
         GetType(Form).GetMethod("OnActivated", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {EventArgs.Empty})
     End Sub

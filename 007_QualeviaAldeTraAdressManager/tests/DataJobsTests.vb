@@ -6,20 +6,6 @@ Imports C1.Win.C1Ribbon
 ''' buttons on; the clip and post messages go through bp_Runtime's stand-ins (files in the temp folder).
 ''' </summary>
 Public Class DataJobsTests
-    ''' <summary>Runs parJob and answers every modal window it opens with the button parKnopf, or closes it.</summary>
-    Private Shared Sub Antworte(parJob As Action, Optional parKnopf As String = "")
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each dlg As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).ToList()
-                                   Dim b As Button = dlg.Controls.OfType(Of Button)().FirstOrDefault(Function(x) x.Text = parKnopf)
-                                   If b IsNot Nothing Then b.PerformClick() Else dlg.Close()
-                               Next
-                           End Sub
-        t.Start()
-        parJob()
-        t.Dispose()
-    End Sub
-
     ''' <summary>A copy of the address database without rows (as one made from the structure file).</summary>
     Private Shared Function LeereDatenbank(parDb As String) As String
         Dim s As String = IO.Path.ChangeExtension(parDb, "BP3AD")

@@ -11,20 +11,6 @@ Public Class EditJobsTests
         GetType(Control).GetMethod("On" & parEreignis, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(parControl, {EventArgs.Empty})
     End Sub
 
-    ''' <summary>Runs parJob and lets parAntwort answer every modal window it opens (a message box: its button parKnopf).</summary>
-    Private Shared Sub Antworte(parJob As Action, Optional parKnopf As String = "", Optional parAntwort As Action(Of Form) = Nothing)
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each dlg As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal AndAlso x.Visible).ToList()
-                                   If parAntwort IsNot Nothing Then parAntwort(dlg) : Continue For
-                                   dlg.Controls.OfType(Of Button)().First(Function(x) x.Text = parKnopf).PerformClick()
-                               Next
-                           End Sub
-        t.Start()
-        parJob()
-        t.Dispose()
-    End Sub
-
     ''' <summary>Lets the worker threads that load the long texts hand their calls to the window.</summary>
     Private Shared Sub Warte()
         For i As Integer = 1 To 15

@@ -9,10 +9,6 @@ Imports C1.Win.C1Ribbon
 Public Class PrintJobsTests
     Private Const NonPublic As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
 
-    Private Shared Sub Klicke(parItem As RibbonItem)
-        GetType(RibbonItem).GetMethod("PerformClick", NonPublic).Invoke(parItem, Nothing)
-    End Sub
-
     ''' <summary>Runs parJob and answers every modal window it opens with parAntwort (Mono's "no printer" message too), after
     ''' handing it to parVorschau (the document of a print preview, else Nothing). Returns the first modal window.</summary>
     Private Shared Function Modal(parJob As Action, Optional parVorschau As Action(Of PrintDocument) = Nothing, Optional parAntwort As DialogResult = DialogResult.Cancel) As Form
