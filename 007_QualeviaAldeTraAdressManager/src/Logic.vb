@@ -1055,6 +1055,7 @@ Friend NotInheritable Class Logic
 
       BindingListAdrSbJoin = New DataListAdrSB(
         (BindingListAdrSbJoin.Where(Function(x) (Not AdrRows.Contains(x.ID)))).ToList)
+      BindingSourceAdrSB.Position = 0 ' Mono: a position past the end of the next list breaks the bindings
       BindingSourceAdrSB.DataSource = BindingListAdrSbJoin
 
 
@@ -1087,6 +1088,7 @@ Friend NotInheritable Class Logic
 
     DAL.Instance.DeleteRecsADR(AdrRows, SBRows, DeletionType)
     BindingListAdrSbJoin = Me.CreateViewSB(ListADDRESS, ListSB)
+    BindingSourceAdrSB.Position = 0 ' Mono: a position past the end of the next list breaks the bindings
     BindingSourceAdrSB.DataSource = BindingListAdrSbJoin
 
   End Sub
@@ -1115,6 +1117,7 @@ Friend NotInheritable Class Logic
     End If
     ' Unlike the other views, the grid is rebuilt here before the database delete.
     BindingListAdrSbJoin = Me.CreateViewAdrSB(ListADDRESS, ListSB)
+    BindingSourceAdrSB.Position = 0 ' Mono: a position past the end of the next list breaks the bindings
     BindingSourceAdrSB.DataSource = BindingListAdrSbJoin
 
     DAL.Instance.DeleteRecsADR(AdrRows, SBRows, DeletionType)

@@ -192,6 +192,10 @@ Friend Class ChangeTracker
 
     Public Sub Commit()
         If Not bGlobalRollback Then
+            ' A value set back unchanged (Mono's bindings write every value they show back, Nothing as "") is no change.
+            For Each cp As ChangedProperty In Me.ChangedProperties.ToList
+                If Equals(If(CurrentObject.GetType.GetProperty(cp.PropertyName).GetValue(CurrentObject, Nothing), ""), If(cp.ValueBefore, "")) Then Me.ChangedProperties.Remove(cp)
+            Next
             If Me.Changed Then
                 RaiseEvent ChangeTrackingAction(Me, New ChangeTrackingActionEventArgs(ChangeTrackingActionEventArgs.ActionTypeEnum.Commit, CurrentObject, (From cp As ChangedProperty In Me.ChangedProperties Select cp.PropertyName).ToArray))
                 ' Cleared after the event, so handlers still see Changed as True.

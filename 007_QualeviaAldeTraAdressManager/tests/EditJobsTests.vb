@@ -68,6 +68,37 @@ Public Class EditJobsTests
     End Sub
 
     <Fact>
+    Public Sub AnsehenSchreibtNichtsZurueckUndEineAenderungVonAussenBleibt()
+        Dim db As String = Arbeitsordner()
+        Dim f As frmAdressManager = Starte()
+        BPDBEngine.SetUpNonSELECT(db, "UPDATE ADR SET Suchname = 'ALPHA NEU' WHERE ID = 2") ' ALPHA is the current row
+        Klicke(f.RibbonButton_MoveNext_Record)
+        Klicke(f.RibbonButton_Aktualisieren) ' F5
+        Klicke(f.RibbonButton_MoveFirst_Record)
+        Assert.Equal("ALPHA NEU", f.TextBoxSuchname.Text)
+        f.Close()
+        Assert.Equal("ALPHA NEU||", Wert("SELECT Suchname, Code, Aktualisierung FROM ADR WHERE ID = 2"))
+        Assert.Equal("|", Wert("SELECT Code, Aktualisierung FROM ADR WHERE ID = 1"))
+    End Sub
+
+    <Fact>
+    Public Sub NachDemLoeschenDerLetztenZeileGehenDieReiterUndEineAenderungWirdGespeichert()
+        Arbeitsordner()
+        Dim f As frmAdressManager = Starte()
+        Klicke(f.RibbonButton_MoveLast_Record)
+        f.MyBechFlex.SelectionMode = C1.Win.C1FlexGrid.SelectionModeEnum.ListBox
+        f.MyBechFlex.Rows(2).Selected = True ' BETA, the current row
+        Antworte(Sub() Klicke(f.RibbonButton_DeleteRecord), "OK")
+        For Each p As C1.Win.C1Command.C1DockingTabPage In f.TabEdit.TabPages
+            f.TabEdit.SelectedTab = p
+            GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.TabEdit, {EventArgs.Empty})
+        Next
+        f.TextBoxName1.Text = "Alpha Neu"
+        f.Close()
+        Assert.Equal("ALPHA|Alpha Neu", Wert("SELECT Suchname, Name1 FROM ADR"))
+    End Sub
+
+    <Fact>
     Public Sub SachbearbeiterNeuAlsAktuellenSetzenUndLoeschen()
         Arbeitsordner()
         Dim f As frmAdressManager = Starte(parAdressID:="2") ' ALPHA, without SB
