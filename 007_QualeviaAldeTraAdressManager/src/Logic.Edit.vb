@@ -4,7 +4,7 @@ Partial Friend NotInheritable Class Logic
     ''' A BindingSource that behaves as .NET's does where Mono's differs and the code relies on it: AddNew makes the
     ''' new item current, also in an empty list (AddNewADRrecord, AddNewSachbearbeiter, AddNewZusAdress), and
     ''' CurrentChanged comes once per change (Mono raises it twice in a row; the second raise made the change trackers
-    ''' commit a new record early).
+    ''' commit a new record early), and ResetCurrentItem shows the current item's values in the bound controls.
     ''' </summary>
     Private Class BindingSourceMitNeuPosition
         Inherits BindingSource
@@ -25,6 +25,15 @@ Partial Friend NotInheritable Class Logic
             bCurrentGemeldet = True
             oGemeldet = Current
             MyBase.OnCurrentChanged(e)
+        End Sub
+
+        Protected Overrides Sub OnListChanged(e As ListChangedEventArgs)
+            MyBase.OnListChanged(e)
+            If e.ListChangedType = ListChangedType.ItemChanged AndAlso e.PropertyDescriptor Is Nothing AndAlso e.NewIndex = Position Then
+                For Each b As Binding In CurrencyManager.Bindings ' Mono's bindings don't read a reset current item again
+                    b.ReadValue()
+                Next
+            End If
         End Sub
     End Class
 End Class

@@ -615,6 +615,7 @@ Friend NotInheritable Class Logic
 
 
         End If
+        BindingSourceSB.Position = 0 ' Mono: a position past the end of the next list breaks the bindings
         BindingSourceSB.DataSource = BindingListSB
         instForm.MyBechFlex.Invalidate(instForm.MyBechFlex.Row, instForm.MyBechFlex.Col)
       End If
@@ -907,6 +908,7 @@ Friend NotInheritable Class Logic
         .SB_Name = Trt("Neuer Sachbearbeiter")
       End With
     End If
+    BindingSourceSB.ResetCurrentItem() ' the bound controls show the new SB's values
 
     If Not ListSB Is Nothing Then
       ' The new SB is appended last. A rollback in SB_Creation_Finalization_ChangeTrackingAction
@@ -922,7 +924,7 @@ Friend NotInheritable Class Logic
       RemoveHandler BindingSourceAdrSB.CurrentChanged, AddressOf BindingSourceAdrSB_CurrentChanged
       AddHandler BindingSourceAdrSB.AddingNew, AddressOf BindingSourceAdrSB_AddingNew_AttachSB
       BindingSourceAdrSB.AddNew()
-      BindingSourceAdrSB.Sort = "SUCHNAME ASC, SB_AdrID ASC"
+      BindingSourceAdrSB.Sort = "Suchname ASC, SB_AdrID ASC" ' Mono finds the property by its exact name
       BindingSourceAdrSB.Position = GetIndexOf_SB_In_BindingListAdrSbJoin(-5)
       sb.SB_ID = 0
       sb.SB_AdrID = sb.SB_AdrID
@@ -1197,6 +1199,7 @@ Friend NotInheritable Class Logic
       End If
     End If
     iIndexAdrSbRollback = -1
+    RemoveHandler BindingSourceAdrSB.CurrentChanged, AddressOf BindingSourceAdrSB_CurrentChanged ' attached once: AddNewSachbearbeiter may have attached it
     AddHandler BindingSourceAdrSB.CurrentChanged, AddressOf BindingSourceAdrSB_CurrentChanged
   End Sub
 

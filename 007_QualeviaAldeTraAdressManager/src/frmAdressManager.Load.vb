@@ -37,6 +37,8 @@ Partial Public Class frmAdressManager
             AddHandler .BindingSourceZusAdr.CurrentChanged, AddressOf BindingSourceZusAdr_CurrentChanged
             AddHandler .BindingSourceAdrSB.DataSourceChanged, AddressOf BindingSourceAdrSB_DataSourceChanged
             AddHandler .BindingSourceSB.DataSourceChanged, AddressOf BindingSourceSB_DataSourceChanged
+            AddHandler .BindingSourceSB.ListChanged, AddressOf BindingSourceSB_DataSourceChanged ' also after AddNew and RemoveCurrent
+            AddHandler .BindingSourceSB.ListChanged, Sub() ListBoxSB.Invalidate() ' Mono's list box doesn't draw a changed item again
         End With
         fill_RibbonQat()
         PopulateLetterPanel()

@@ -121,6 +121,28 @@ Public Class EditJobsTests
     End Sub
 
     <Fact>
+    Public Sub NeueSachbearbeiterNacheinanderBehaltenIhreNamenUndIhreAdresse()
+        Arbeitsordner()
+        Dim f As frmAdressManager = Starte(parAdressID:="2") ' ALPHA, without SB
+        For Each sName As String In {"Hans Meier", "Eva Klein"}
+            Klicke(f.RibbonButton_SBneu)
+            Assert.Equal({"Neuer Sachbearbeiter", "True"}, {f.TextBox_SB_Name.Text, CStr(f.GroupBox2.Enabled)})
+            f.TextBox_SB_Name.Text = sName
+            Verlasse(f.TextBox_SB_Name) ' saves
+        Next
+        Assert.Equal({"Hans Meier", "Eva Klein"}, f.ListBoxSB.Items.Cast(Of Object).Select(Function(x) f.ListBoxSB.GetItemText(x)))
+        Klicke(f.RibbonToggleButton_SBview) ' a third one in the contact-person view, then the row of BETA with its one SB
+        Klicke(f.RibbonButton_SBneu)
+        f.TextBox_SB_Name.Text = "Otto Dritt"
+        Verlasse(f.TextBox_SB_Name)
+        Klicke(f.RibbonButton_MoveLast_Record)
+        Assert.Equal("Hans Beta", f.TextBox_SB_Name.Text)
+        f.Close()
+        Assert.Equal("3|2", Wert("SELECT COUNT(*), MIN(SB_AdrID) FROM SB WHERE SB_Name IN ('Hans Meier', 'Eva Klein', 'Otto Dritt') AND SB_AdrID = 2"))
+        Assert.Equal("3", Wert("SELECT COUNT(*) FROM SB WHERE SB_AdrID <> 1"))
+    End Sub
+
+    <Fact>
     Public Sub ZusatzadresseNeuMitLangtextUndLoeschen()
         Arbeitsordner()
         Dim f As frmAdressManager = Starte(parAdressID:="1")
