@@ -18,6 +18,12 @@ Partial Friend Class DAL
         Return String.Join(",", ids)
     End Function
 
+    ''' <summary>Stores parStichwort as a long-text filter of the filter tree: a Tree_Filter row below the root row Suchwort, key "tFilter_" and the keyword.</summary>
+    Public Sub LangtextFilterSpeichern(ByVal parStichwort As String)
+        Qualevia.Allgemein.DB.BPDBEngine.SetUpNonSELECT(DbPath.GetDbPath(DbPath.DatabaseEnum.ADRConfig), "INSERT INTO Tree_Filter (ParentID, [Key], [Text]) SELECT ID, @p0, @p1 FROM Tree_Filter WHERE [Key] = @p2",
+                                                        "tFilter_" & parStichwort, parStichwort, "Suchwort")
+    End Sub
+
     ''' <summary>The text of a long text: an RTF document is read through a RichTextBox, anything else is plain text.</summary>
     Private Shared Function LangtextAlsText(ByVal parLangtext As Byte()) As String
         Dim s As String = Text.Encoding.GetEncoding(28591).GetString(parLangtext)

@@ -119,6 +119,7 @@ Partial Public Class MultiSortEdit
                     ' A left click on the root node also raises ApplySort, with
                     ' "ROOT_NODE_CUSTOM_SORT" as the sort string.
                     OnApplySort(e.Node.Name)
+                    If e.Node.Parent IsNot Nothing Then myTextBox.Text = e.Node.Text
                 End If
             ElseIf e.Button = Windows.Forms.MouseButtons.Right _
                     AndAlso e.Node IsNot myTreeView.Nodes("ROOT_NODE_CUSTOM_SORT") Then

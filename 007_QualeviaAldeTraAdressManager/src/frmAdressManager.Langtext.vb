@@ -2,11 +2,18 @@ Partial Public Class frmAdressManager
 
     ''' <summary>
     ''' Long-text filter: the grid shows the addresses whose long text, or the long text of one of their
-    ''' additional addresses, holds the keyword (case ignored). Without a keyword the user is asked for one.
+    ''' additional addresses, holds the keyword (case ignored). Without a keyword the user is asked for one; asked
+    ''' for the filter tree (parImBaum), it also becomes a long-text filter node there.
     ''' </summary>
-    Private Sub FilterApplyWorkLangText(ByVal parStichwort As String)
-        If parStichwort = "" Then parStichwort = InputBox(Trt("Stichwort"), Trt("Langtext nach Stichwort suchen"))
-        If parStichwort = "" Then Exit Sub
+    Private Sub FilterApplyWorkLangText(ByVal parStichwort As String, Optional ByVal parImBaum As Boolean = False)
+        If parStichwort = "" Then
+            parStichwort = InputBox(Trt("Stichwort"), Trt("Langtext nach Stichwort suchen"))
+            If parStichwort = "" Then Exit Sub
+            If parImBaum Then
+                DAL.Instance.LangtextFilterSpeichern(parStichwort)
+                FilterTree1.LangText_Filter_Update("tFilter_" & parStichwort)
+            End If
+        End If
         Cursor.Current = Cursors.WaitCursor
         Dim sIDs As String = DAL.Instance.GetIDListLangtextStichwort(parStichwort)
         Logic.Instance.Langtext_Filter(If(sIDs = "", "0", sIDs))

@@ -47,6 +47,7 @@ Partial Public Class frmAdressManager
         Initialize_DragDrop()
         Initialize_SearchFunctionality()
         LoadSetting_FRMStartLocationSize()
+        Logic.Instance.LastSort = Bechwin_Eintrag(GlobalAppName, "LastSort") ' the first address view sorts by it (SetCurrentView)
 
         ' The address view loads the addresses; then ViewMode "2" shows the contact persons and "3" the complete view
         ' (the values SwitchView sets and Take reads).
@@ -54,6 +55,7 @@ Partial Public Class frmAdressManager
             btnView.Pressed = True
             RibbonToggleButton_SwitchView(btnView, e)
         Next
+        AdrZusatzFelderNamenLesen()
         PositioniereId(CInt(Val(AdressID)))
         For i As Integer = 0 To Logic.Instance.BindingSourceSB.Count - 1
             If CStr(Logic.Instance.BindingSourceSB(i).SB_ID) = SBIDwanted Then Logic.Instance.BindingSourceSB.Position = i

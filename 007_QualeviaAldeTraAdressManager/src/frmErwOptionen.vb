@@ -484,7 +484,7 @@ Public Class frmErwOptionen
         Select Case iOLD_FieldListMask
 
             Case 0
-
+                sAdrToClipMask = tbFieldListMask.Text
             Case 1
                 sSBToClipMask = tbFieldListMask.Text
 
@@ -522,7 +522,7 @@ Public Class frmErwOptionen
                 sAdrToClipMask = tbFieldListMask.Text
 
             Case 1
-
+                sSBToClipMask = tbFieldListMask.Text
             Case 2
 
         End Select

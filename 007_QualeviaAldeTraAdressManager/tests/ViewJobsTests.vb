@@ -3,10 +3,10 @@ Imports System.Reflection
 ''' <summary>Issue 12: views, navigation, search, letter bar, filter tree, sorting, grid layout, options, LV overview, project sums.</summary>
 Public Class ViewJobsTests
 
-    ''' <summary>A left click on the tree node with that text, as the tree view raises it.</summary>
-    Private Shared Sub KlickeKnoten(parTree As TreeView, parText As String)
+    ''' <summary>A click (left unless told) on the tree node with that text, as the tree view raises it.</summary>
+    Private Shared Sub KlickeKnoten(parTree As TreeView, parText As String, Optional parTaste As MouseButtons = MouseButtons.Left)
         Dim suche As Func(Of TreeNodeCollection, TreeNode) = Function(nn) nn.Cast(Of TreeNode).Select(Function(n) If(n.Text = parText, n, suche(n.Nodes))).FirstOrDefault(Function(n) n IsNot Nothing)
-        GetType(TreeView).GetMethod("OnNodeMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(parTree, {New TreeNodeMouseClickEventArgs(suche(parTree.Nodes), MouseButtons.Left, 1, 0, 0)})
+        GetType(TreeView).GetMethod("OnNodeMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(parTree, {New TreeNodeMouseClickEventArgs(suche(parTree.Nodes), parTaste, 1, 0, 0)})
     End Sub
 
     ''' <summary>Projects (ID 1…) with LVs (ProjektID, AuftragnehmerId …) and bidders (BieterID, LVID, AdrID, Aufsumme, VergabeDatum …) in PROJEKT.BP3DB.</summary>
@@ -112,14 +112,21 @@ Public Class ViewJobsTests
         Dim db As String = Arbeitsordner(), d As String = IO.Path.GetDirectoryName(db) & IO.Path.DirectorySeparatorChar
         BPDBEngine.SetUpNonSELECT(db, "UPDATE ADR SET Farbkennung = @p0 WHERE ID = 1", "R")
         BPDBEngine.SetUpNonSELECT(db, "UPDATE ADR SET Bemerkung = @p0 WHERE ID = 2", Text.Encoding.ASCII.GetBytes("{\rtf1\ansi Holzbau seit 1990}"))
-        ' a field group NAME1 (ID 5) with a single-field filter, and a long-text keyword (below Suchwort, ID 4)
-        For Each z As Object() In {New Object() {2, "", "NAME1", "-Field;10"}, New Object() {5, "", "Alpha", "SFF;AND" & vbTab & "ADR.Name1" & vbTab & "LIKE" & vbTab & "Alpha*"},
-                                   New Object() {4, "tFilter_holz", "holz", ""}}
+        ' a field group NAME1 (ID 5) with a single-field filter
+        For Each z As Object() In {New Object() {2, "", "NAME1", "-Field;10"}, New Object() {5, "", "Alpha", "SFF;AND" & vbTab & "ADR.Name1" & vbTab & "LIKE" & vbTab & "Alpha*"}}
             BPDBEngine.SetUpNonSELECT(d & "AdrConfig.BP3DB", "INSERT INTO Tree_Filter (ParentID, [Key], [Text], [Tag]) VALUES (@p0, @p1, @p2, @p3)", z)
         Next
         Projekt(d, {"P1"}, {1, 1}, {1, 1, 1, 100.0, #3/1/2024#})
         Dim f As frmAdressManager = Starte(parAdressID:="2")
         Aktiviere(f)
+        KlickeKnoten(f.FilterTree1, "Filtern im Langtext", MouseButtons.Right) ' its menu: "Filter hinzufügen", keyword "holz"
+        Dim menue As ContextMenuStrip = f.FilterTree1.GetType().GetField("ctxMenu", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f.FilterTree1)
+        Antworte(Sub() menue.Items.Cast(Of ToolStripItem).First(Function(x) x.Text = "Filter hinzufügen").PerformClick(),
+                 parAntwort:=Sub(dlg)
+                                 dlg.Controls.OfType(Of TextBox).Single().Text = "holz"
+                                 dlg.AcceptButton.PerformClick()
+                             End Sub)
+        Assert.Equal({"holz", "ALPHA"}, {f.FilterTree1.SelectedNode.Text, String.Join(",", Suchnamen(f))})
         Dim ergebnis As New List(Of String)
         For Each s As String In {"Rot", "Alpha", "holz", "Auftragnehmer"}
             KlickeKnoten(f.FilterTree1, s)
@@ -131,22 +138,30 @@ Public Class ViewJobsTests
         Assert.Equal({"ALPHA", "BETA"}, Suchnamen(f))
         Assert.Equal({"Filter: Aus", "BETA"}, {f.FilterStatusAnzeige.Text, CStr(Logic.Instance.BindingSourceAdrSB.Current.Suchname)})
         f.Close()
+        f = Starte()
+        Aktiviere(f)
+        KlickeKnoten(f.FilterTree1, "holz")
+        Assert.Equal({"ALPHA"}, Suchnamen(f))
+        f.Close()
     End Sub
 
     <Fact>
     Public Sub MehrstufigeSortierungDesSortierbaumsOrdnetNachAllenStufen()
         Dim db As String = Arbeitsordner()
         BPDBEngine.SetUpNonSELECT(db, "INSERT INTO ADR (ID, AdrNr, Suchname) VALUES (@p0, @p0, @p1)", 3, "GAMMA")
-        BPDBEngine.SetUpNonSELECT(db, "UPDATE ADR SET Ort = CASE ID WHEN @p0 THEN @p1 ELSE @p2 END", 2, "Bonn", "Köln")
+        BPDBEngine.SetUpNonSELECT(db, "UPDATE ADR SET Ort = CASE ID WHEN @p0 THEN @p1 ELSE @p2 END", 2, "Köln", "Bonn")
         Dim f As frmAdressManager = Starte()
         Aktiviere(f) ' fills the sort tree
         Dim tree As TreeView = f.MultiSortEdit1.myTreeView
         tree.Nodes(0).Nodes.Add("Ort DESC, Suchname DESC", "Ort DESC, Suchname DESC") ' as frmMultiSort's OK adds it
         KlickeKnoten(tree, "Ort DESC, Suchname DESC")
-        Assert.Equal({"GAMMA", "BETA", "ALPHA"}, Suchnamen(f))
+        Assert.Equal({"ALPHA", "GAMMA", "BETA"}, Suchnamen(f))
         KlickeKnoten(tree, "Ort") ' a field: Ort, then Suchname, ascending
-        Assert.Equal({"ALPHA", "BETA", "GAMMA"}, Suchnamen(f))
+        Assert.Equal({"BETA", "GAMMA", "ALPHA"}, Suchnamen(f))
         Assert.Equal("Ort", Logic.Instance.LastSort)
+        f.Close()
+        f = Starte()
+        Assert.Equal({"BETA", "GAMMA", "ALPHA"}, Suchnamen(f))
         f.Close()
     End Sub
 
@@ -175,6 +190,10 @@ Public Class ViewJobsTests
                       o.chkZusatzSpaltenZeigen.Checked = True
                       o.cbDefaultFieldForSearchName1.Checked = True
                       o.tbFieldListMask.Text = "{ADR.Name1}" & vbCrLf & "{ADR.Ort}"
+                      o.obFieldListMaskSelection1.PerformClick() ' the contact-person mask
+                      o.tbFieldListMask.Text = "{SB.SB_Name}"
+                      o.obFieldListMaskSelection0.PerformClick()
+                      o.obFieldListMaskSelection1.PerformClick()
                       o.cmdOK.PerformClick()
                   End Sub)
         Assert.Equal("Kundennr" & Chr(158) & Chr(158) & Chr(158) & Chr(158), DAL.Instance.ReadSpaltenNamen1_4())
@@ -182,6 +201,7 @@ Public Class ViewJobsTests
         Dim ini As String = IO.File.ReadAllText(Environ("ALDETRA_INI"))
         Assert.Contains("ZusatzSpaltenZeigen=True", ini)
         Assert.Contains("AdrToClipMask={ADR.Name1}{13}{10}{ADR.Ort}", ini)
+        Assert.Contains("SBToClipMask={SB.SB_Name}", ini)
         Assert.Contains("DefaultFieldForSearchName=2", ini)
         f.Close()
     End Sub
