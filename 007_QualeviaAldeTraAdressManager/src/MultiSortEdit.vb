@@ -31,6 +31,9 @@ Partial Public Class MultiSortEdit
 
         myTextBox = New ToolStripTextBox
         myTextBox.Size = New System.Drawing.Size(200, myTextBox.Size.Height)
+        ' Mono sizes a tool-strip text box by its text and gives none that does not fit the strip any width (the
+        ' 200 pixels don't fit beside the label in the 285-pixel panel): the box keeps 100 pixels.
+        myTextBox.Control.MinimumSize = New System.Drawing.Size(100, 0)
         myTextBox.ReadOnly = True
         myTextBox.BorderStyle = BorderStyle.Fixed3D
         myToolStrip.Items.Add(New ToolStripLabel("Aktuelle Sortierung:"))
