@@ -174,6 +174,42 @@ Public Class PrintJobsTests
     End Sub
 
     <Fact>
+    Public Sub FehlerInEinemHandlerWaehrendApplicationRunSchreibtDenFehlerbericht()
+        Arbeitsordner()
+        Dim log As String = Programme(), tmp As String = IO.Path.GetDirectoryName(log), alt As String = Environ("tmp")
+        IO.File.WriteAllText(tmp & "/PROJEKT.BP3DB", New String("x"c, 4096)) ' no database: the order sums throw
+        Environment.SetEnvironmentVariable("tmp", tmp)
+        Dim msg As Type = GetType(Form).Assembly.GetType("System.Windows.Forms.Msg")
+        Dim post As MethodInfo = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUI").GetMethod("PostMessage", BindingFlags.NonPublic Or BindingFlags.Static, Nothing, {GetType(IntPtr), msg, GetType(IntPtr), GetType(IntPtr)}, Nothing)
+        Dim ansicht = Function(i As RibbonItem) CType(GetType(RibbonItem).GetProperty("Views", NonPublic).GetValue(i), IEnumerable(Of ToolStripItem)).First()
+        Dim t As New Timer With {.Interval = 500}, f As frmAdressManager = Nothing
+        AddHandler t.Tick, Sub()
+                               f = Application.OpenForms.OfType(Of frmAdressManager)().FirstOrDefault()
+                               If f Is Nothing Then Exit Sub
+                               t.Stop()
+                               ansicht(f.RibbonTab2).PerformClick() ' Daten
+                               Dim b As ToolStripItem = ansicht(f.RibbonButtonAuftragssumme_Projekte)
+                               For Each m As Integer In {&H200, &H201, &H202} ' the mouse moves onto the button and clicks it, as X11 brings it
+                                   post.Invoke(Nothing, {b.Owner.Handle, [Enum].ToObject(msg, m), New IntPtr(If(m = &H201, 1, 0)), New IntPtr((b.Bounds.Y + 5) << 16 Or (b.Bounds.X + 5))})
+                               Next
+                           End Sub
+        t.Start()
+        Dim frage As Form = Modal(Sub() Standalone.Program.Main({}), parAntwort:=DialogResult.Yes)
+        t.Dispose()
+        ' as in a new process: no handler of the start, no message loop context that the error left behind (Mono's timers and
+        ' message boxes go by it), no post receiver of the disposed window, no quit message of it in the queue
+        GetType(Application).GetField("ThreadException", BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, Nothing)
+        GetType(Form).GetMethod("OnFormClosed", NonPublic).Invoke(f, {New FormClosedEventArgs(CloseReason.None)})
+        Dim thread As Type = GetType(Form).Assembly.GetType("System.Windows.Forms.Application+MWFThread")
+        thread.GetProperty("Context").SetValue(thread.GetProperty("Current").GetValue(Nothing), Nothing)
+        Application.DoEvents()
+        Environment.SetEnvironmentVariable("tmp", alt)
+        Assert.Equal("Unbehandelter Fehler", frage?.Text)
+        Assert.Contains("modProjSummen.ProjSummenCall_DLL", IO.File.ReadAllText(tmp & "/AdressManager.exe_Fehlerbericht.xml"))
+        Assert.Equal({"BPPopEMail.exe [-XML" & tmp & "\~NetBPPopEMail.xml]"}, Gestartet(log, 1))
+    End Sub
+
+    <Fact>
     Public Sub AuswahlGibtDieIDsDerMarkiertenAdressenZurueck()
         Dim adr = Function(id As Integer, s As String) New Hashtable From {{"ID", id}, {"ADRSUCHNAME", s}, {"BEZEICHNUNG", ""}, {"NAME1", s & " GmbH"}, {"NAME2", ""},
                                                                           {"STRASSE", ""}, {"PLZ", ""}, {"TELEFON2", ""}, {"TELEFAX", ""}, {"MOBIL", ""}, {"EMAIL", ""}}

@@ -13,7 +13,12 @@ Namespace Standalone
             ApplicationStartup.ViewMode = arg(3)
             ApplicationStartup.SBIDwanted = arg(4)
             ApplicationStartup.Caption = arg(5)
+            ' Mono ignores SetUnhandledExceptionMode: an error in an event handler goes to ThreadException; thrown on from
+            ' there (its stack trace kept), it leaves Application.Run and ends in RunApplication's error report.
+            AddHandler Application.ThreadException, Sub(s, e) Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(e.Exception).Throw()
             ApplicationStartup.RunApplication(False)
+            ' The window that such an error leaves open is disposed (Mono's finalizers fail on it when the program ends).
+            For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList() : f.Dispose() : Next
         End Sub
     End Module
 End Namespace
