@@ -111,6 +111,24 @@ Public Class ProjTreeTests
         Assert.NotEqual("", Bechwin_Eintrag("bp_ProjTreeNet", "FRMStartLocationSize", ""))
     End Sub
 
+    ''' <summary>P2: letters typed in the tree select the row that starts with them; the dialog's mnemonics (&amp;OK, &amp;Abbrechen) don't take them.</summary>
+    <Fact>
+    Public Sub TippenImBaumWaehltDieZeile()
+        Neu()
+        Using f As frmProjTree = Zeige(1100)
+            Waehle(f, "ST1")
+            f.C1FlexGrid1.Col = f.C1FlexGrid1.Tree.Column
+            f.C1FlexGrid1.Focus()
+            ' Each WM_CHAR as the message loop hands it on: first to PreProcessMessage (the form's mnemonics), then to the grid.
+            For Each c As Char In "Hochbau"
+                Dim m As Message = Message.Create(f.C1FlexGrid1.Handle, &H102, New IntPtr(AscW(c)), IntPtr.Zero)
+                If Not f.C1FlexGrid1.PreProcessMessage(m) Then GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.C1FlexGrid1, {m})
+            Next
+            Assert.Equal("ST2", f.C1FlexGrid1.Rows(f.C1FlexGrid1.Row).UserData)
+            Assert.True(f.Visible)
+        End Using
+    End Sub
+
     ''' <summary>The structure filter's clause: the level and all levels below it (plus 0 for unassigned projects).</summary>
     <Fact>
     Public Sub StrukturIdsUnterEinerStufe()

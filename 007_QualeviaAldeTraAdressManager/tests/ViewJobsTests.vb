@@ -64,11 +64,16 @@ Public Class ViewJobsTests
         Klicke(f.RibbonButton_MovePrevious_Record)
         Assert.Equal(0, bs.Position)
         Klicke(f.RibbonButton_MoveNext_Record)
-        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.MyBechFlex, {EventArgs.Empty})
-        Assert.Equal("2 / 2", f.StatusRecsCount.Text)
+        Assert.Equal(1, bs.Position)
         Klicke(f.RibbonButton_MoveFirst_Record)
         Klicke(f.RibbonButton_SelectAll)
         Assert.Equal({0, 2}, {bs.Position, f.MyBechFlex.Rows.Selected.Count})
+        ' A click on a selected row (where a drag may start): the status bar shows that row's position at once.
+        Dim rc As Rectangle = f.MyBechFlex.GetCellRect(2, 1)
+        For Each m As String In {"OnMouseDown", "OnClick", "OnMouseUp"}
+            GetType(Control).GetMethod(m, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.MyBechFlex, {New MouseEventArgs(MouseButtons.Left, 1, rc.X + 2, rc.Y + 2, 0)})
+        Next
+        Assert.Equal("2 / 2", f.StatusRecsCount.Text)
         f.Close()
     End Sub
 

@@ -786,6 +786,9 @@ namespace C1.Win.C1FlexGrid
             return base.IsInputKey(keyData);
         }
 
+        // Typed characters belong to the grid (editing, type-ahead), not to the form's mnemonics.
+        protected override bool IsInputChar(char charCode) => true;
+
         /// <summary>Moves the cursor for a key; returns false for keys it doesn't handle.</summary>
         bool Navigate(Keys key, bool shift, bool ctrl)
         {
@@ -878,6 +881,13 @@ namespace C1.Win.C1FlexGrid
                 var ht = HitTest(e.X, e.Y);
                 if (ht.Row >= rows.Fixed && ht.Column >= cols.Fixed && (ht.Row != rowSel || ht.Column != colSel)) SetSelection(row, col, ht.Row, ht.Column);
             }
+        }
+
+        // WinForms raises Click before MouseUp: a row move deferred by a possible drag is made first.
+        protected override void OnClick(EventArgs e)
+        {
+            pendingClick?.Invoke(); pendingClick = null;
+            base.OnClick(e);
         }
 
         protected override void OnMouseUp(MouseEventArgs e)
