@@ -129,6 +129,22 @@ Public Class ProjTreeTests
         End Using
     End Sub
 
+    ''' <summary>P2: the search finds a text inside a row ("contains"), also after the tree had the focus again.</summary>
+    <Fact>
+    Public Sub SucheFindetTextInDerZeile()
+        Neu()
+        Using f As frmProjTree = Zeige(1100)
+            Waehle(f, "ST4") ' Schulen: the next row, P100's, has "Schule" inside
+            f.ToolStripButtonSearch.PerformClick()
+            Dim d As Form = Application.OpenForms.Cast(Of Form).Last()
+            d.Focus()
+            f.C1FlexGrid1.Focus()
+            d.Controls.OfType(Of TextBox).Single().Text = "Schule"
+            d.AcceptButton.PerformClick()
+            Assert.Equal("PR1", f.C1FlexGrid1.Rows(f.C1FlexGrid1.Row).UserData)
+        End Using
+    End Sub
+
     ''' <summary>The structure filter's clause: the level and all levels below it (plus 0 for unassigned projects).</summary>
     <Fact>
     Public Sub StrukturIdsUnterEinerStufe()

@@ -40,8 +40,8 @@ Namespace Qualevia.Allgemein.BPSearchDialogNET
                                     ByVal parOpt1 As Boolean, ByVal parOpt2 As Boolean, ByVal parOpt3 As Boolean, ByVal parOpt4 As Boolean,
                                     ByVal parMatchTyp As EnumMatchTyp, ByVal parWert As Double, ByVal parOpt5 As Boolean)
             FlexForSearch = parFlex
-            _MatchTyp = parMatchTyp
             If _Form IsNot Nothing Then Exit Sub
+            _MatchTyp = parMatchTyp
             _txtSuche = New TextBox With {.Location = New Point(8, 10), .Width = 220}
             Dim btnSuchen As New Button With {.Text = "Suchen", .Location = New Point(236, 9)}
             AddHandler btnSuchen.Click, Sub() Suchen()
