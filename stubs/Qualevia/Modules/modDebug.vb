@@ -10,10 +10,13 @@ Public Module modDebug
         Return Debugger.IsAttached
     End Function
 
-    ''' <summary>Appends a time-stamped line to ProgDebugOut.log in the temp folder.</summary>
+    ''' <summary>Appends a time-stamped line to ProgDebugOut.log in the temp folder; a log that can't be written is skipped.</summary>
     Public Sub ProgDebugOut(parText As String, parOptional As Boolean)
         SyncLock oSperre
-            File.AppendAllText(Path.Combine(Path.GetTempPath(), "ProgDebugOut.log"), Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & " " & parText & Environment.NewLine)
+            Try
+                File.AppendAllText(Path.Combine(Path.GetTempPath(), "ProgDebugOut.log"), Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & " " & parText & Environment.NewLine)
+            Catch ex As Exception When TypeOf ex Is IOException OrElse TypeOf ex Is UnauthorizedAccessException
+            End Try
         End SyncLock
     End Sub
 
