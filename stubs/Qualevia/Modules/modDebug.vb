@@ -10,12 +10,12 @@ Public Module modDebug
         Return Debugger.IsAttached
     End Function
 
-    ''' <summary>Appends a time-stamped line to ProgDebugOut.log in the temp folder; a log that can't be written is skipped.</summary>
+    ''' <summary>Appends a time-stamped line to ProgDebugOut.log in the temp folder; where that folder is missing (TMPDIR), the line is skipped.</summary>
     Public Sub ProgDebugOut(parText As String, parOptional As Boolean)
         SyncLock oSperre
             Try
                 File.AppendAllText(Path.Combine(Path.GetTempPath(), "ProgDebugOut.log"), Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & " " & parText & Environment.NewLine)
-            Catch ex As Exception When TypeOf ex Is IOException OrElse TypeOf ex Is UnauthorizedAccessException
+            Catch ex As DirectoryNotFoundException
             End Try
         End SyncLock
     End Sub
