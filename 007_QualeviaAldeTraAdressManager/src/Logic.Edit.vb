@@ -4,7 +4,8 @@ Partial Friend NotInheritable Class Logic
     ''' A BindingSource that behaves as .NET's does where Mono's differs and the code relies on it: AddNew makes the
     ''' new item current, also in an empty list (AddNewADRrecord, AddNewSachbearbeiter, AddNewZusAdress), and
     ''' CurrentChanged comes once per change (Mono raises it twice in a row; the second raise made the change trackers
-    ''' commit a new record early), and ResetCurrentItem shows the current item's values in the bound controls.
+    ''' commit a new record early), ResetCurrentItem shows the current item's values in the bound controls, and the
+    ''' controls of an empty list are empty.
     ''' </summary>
     Private Class BindingSourceMitNeuPosition
         Inherits BindingSource
@@ -28,6 +29,11 @@ Partial Friend NotInheritable Class Logic
         End Sub
 
         Protected Overrides Sub OnListChanged(e As ListChangedEventArgs)
+            If Count = 0 AndAlso CurrencyManager IsNot Nothing Then
+                For Each b As Binding In CurrencyManager.Bindings ' Mono leaves the last item's values in the controls of an empty list
+                    If b.PropertyName = "Checked" Then DirectCast(b.Control, CheckBox).Checked = False Else b.Control.Text = ""
+                Next
+            End If
             MyBase.OnListChanged(e)
             If e.ListChangedType = ListChangedType.ItemChanged AndAlso e.PropertyDescriptor Is Nothing AndAlso e.NewIndex = Position Then
                 For Each b As Binding In CurrencyManager.Bindings ' Mono's bindings don't read a reset current item again

@@ -192,9 +192,10 @@ Friend Class ChangeTracker
 
     Public Sub Commit()
         If Not bGlobalRollback Then
-            ' A value set back unchanged (Mono's bindings write every value they show back, Nothing as "") is no change.
+            ' A value set back unchanged (Mono's bindings write every value they show back, Nothing as "") is no change;
+            ' the ID that NewAdrCreation sets marks a new record, which is committed even so.
             For Each cp As ChangedProperty In Me.ChangedProperties.ToList
-                If Equals(If(CurrentObject.GetType.GetProperty(cp.PropertyName).GetValue(CurrentObject, Nothing), ""), If(cp.ValueBefore, "")) Then Me.ChangedProperties.Remove(cp)
+                If cp.PropertyName <> "ID" AndAlso Equals(If(CurrentObject.GetType.GetProperty(cp.PropertyName).GetValue(CurrentObject, Nothing), ""), If(cp.ValueBefore, "")) Then Me.ChangedProperties.Remove(cp)
             Next
             If Me.Changed Then
                 RaiseEvent ChangeTrackingAction(Me, New ChangeTrackingActionEventArgs(ChangeTrackingActionEventArgs.ActionTypeEnum.Commit, CurrentObject, (From cp As ChangedProperty In Me.ChangedProperties Select cp.PropertyName).ToArray))

@@ -254,6 +254,7 @@ Partial Public Class frmAdressManager
         Else
             GroupBox2.Enabled = False
             GroupBox3.Enabled = False
+            ListBoxSB_SelectedIndexChanged(Nothing, Nothing) ' Mono's list box reports no change to an empty selection
         End If
 
         SetImages4TabEdit()

@@ -272,8 +272,7 @@ Partial Public Class frmAdressManager
 
 
     Private Sub FilterTree1_FilterApplyLangtext(parStichwort As String) Handles FilterTree1.FilterApplyLangtext
-        FilterApplyWorkLangText(parStichwort, True)
-        bFlex_Filter = True
+        If FilterApplyWorkLangText(parStichwort, True) Then bFlex_Filter = True
         SetStatusBarLabels()
     End Sub
 

@@ -48,6 +48,24 @@ Public Class EditJobsTests
     End Sub
 
     <Fact>
+    Public Sub NeueAdresseInEinerLeerenDatenbankZeigtIhreZeileUndWirdGespeichert()
+        Dim db As String = Arbeitsordner()
+        BPDBEngine.SetUpNonSELECT(db, "DELETE FROM ADR")
+        Dim f As frmAdressManager = Starte()
+        Klicke(f.RibbonButton_NewAddress)
+        Assert.Equal(2, f.MyBechFlex.Rows.Count)
+        Assert.True(f.splitGridEdit.Enabled)
+        f.TextBoxName1.Text = "Mueller Bau GmbH"
+        Verlasse(f.TextBoxName1)
+        Klicke(f.RibbonButton_NewAddress)
+        f.TextBoxName1.Text = "Schmidt Elektro"
+        Verlasse(f.TextBoxName1)
+        f.Close()
+        Assert.Equal("1|Mueller Bau GmbH", Wert("SELECT AdrNr, Suchname FROM ADR WHERE Name1 = 'Mueller Bau GmbH'"))
+        Assert.Equal("2|Schmidt Elektro", Wert("SELECT AdrNr, Suchname FROM ADR WHERE Name1 = 'Schmidt Elektro'"))
+    End Sub
+
+    <Fact>
     Public Sub EingabeInDerTabelleGiltFuerAlleMarkiertenZeilenUndLoeschenEntferntDieAdresse()
         Arbeitsordner()
         Dim f As frmAdressManager = Starte()
@@ -96,6 +114,27 @@ Public Class EditJobsTests
         f.TextBoxName1.Text = "Alpha Neu"
         f.Close()
         Assert.Equal("ALPHA|Alpha Neu", Wert("SELECT Suchname, Name1 FROM ADR"))
+    End Sub
+
+    <Fact>
+    Public Sub AdresseOhneSachbearbeiterZeigtLeereFelderUndEinKlickLegtKeinenAn()
+        Arbeitsordner()
+        Dim f As frmAdressManager = Starte(parAdressID:="1") ' BETA, current SB "Hans Beta"
+        f.TabEdit.SelectedTab = f.TabPageSB
+        Klicke(f.RibbonButton_MovePrevious_Record) ' ALPHA, without SB
+        Assert.Equal("|False", f.TextBox_SB_Name.Text & "|" & f.CheckBox_SB_AktSB.Checked)
+        Verlasse(f.TextBox_SB_Name, "GotFocus")
+        Verlasse(f.TextBox_SB_Name)
+        Klicke(f.RibbonButton_MoveNext_Record)
+        f.Close()
+        Assert.Equal("1|Hans Beta", Wert("SELECT COUNT(*), MIN(SB_Name) FROM SB"))
+        f = Starte(parAdressID:="2")
+        f.TabEdit.SelectedTab = f.TabPageSB
+        Verlasse(f.TextBox_SB_Name, "GotFocus")
+        f.TextBox_SB_Name.Text = "Eva Klein"
+        Verlasse(f.TextBox_SB_Name)
+        f.Close()
+        Assert.Equal("2|Eva Klein", Wert("SELECT SB_AdrID, SB_Name FROM SB WHERE SB_ID > 1"))
     End Sub
 
     <Fact>

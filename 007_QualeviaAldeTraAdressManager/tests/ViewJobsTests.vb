@@ -126,6 +126,8 @@ Public Class ViewJobsTests
         Aktiviere(f)
         KlickeKnoten(f.FilterTree1, "Filtern im Langtext", MouseButtons.Right) ' its menu: "Filter hinzufügen", keyword "holz"
         Dim menue As ContextMenuStrip = f.FilterTree1.GetType().GetField("ctxMenu", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f.FilterTree1)
+        Antworte(Sub() menue.Items.Cast(Of ToolStripItem).First(Function(x) x.Text = "Filter hinzufügen").PerformClick()) ' no keyword: no filter
+        Assert.Equal("Filter: Aus", f.FilterStatusAnzeige.Text)
         Antworte(Sub() menue.Items.Cast(Of ToolStripItem).First(Function(x) x.Text = "Filter hinzufügen").PerformClick(),
                  parAntwort:=Sub(dlg)
                                  dlg.Controls.OfType(Of TextBox).Single().Text = "holz"
