@@ -5,7 +5,8 @@
 Module Program
     <STAThread>
     Sub Main(args() As String)
-        Dim f As New Qualevia.AldeTra.bp_ProjTreeNet.frmProjTree With {.StartmenueKonstante = If(args.Length > 0, CInt(args(0)), 1100)}
-        If f.ShowDialog() = DialogResult.OK Then Console.WriteLine(f.OutAufrufparameter)
+        Using f As New Qualevia.AldeTra.bp_ProjTreeNet.frmProjTree With {.StartmenueKonstante = If(args.Length > 0, CInt(args(0)), 1100)}
+            If f.ShowDialog() = DialogResult.OK Then Console.WriteLine(f.OutAufrufparameter)
+        End Using ' a dialog left to the finalizer lays out its tool strip, whose images may be finalized already
     End Sub
 End Module
