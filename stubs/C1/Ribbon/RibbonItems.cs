@@ -204,7 +204,9 @@ namespace C1.Win.C1Ribbon
                 if (it is RibbonSeparator || large || col?.Items.Count == 3) Place();
                 if (it is RibbonSeparator) continue;
                 if (col == null) box.Controls.Add(col = C1Ribbon.NewStrip(true));
-                col.Items.Add(it.View(false, large, clicked));
+                var v = it.View(false, large, clicked);
+                if (!large) v.Margin = Padding.Empty; // three small items fit the column's height
+                col.Items.Add(v);
                 if (large) Place();
             }
             Place();
