@@ -172,7 +172,7 @@ namespace InstallRepair
                         string aux = productKeyFromList.GetValue(data, string.Empty).ToString();
                         Logger.WriteLog("Matching data found, returning...");
                         Logger.WriteLog("Value is " + aux);
-                        result = productKeyFromList.GetValue(uninsKeyName).ToString();
+                        result = productKeyFromList.GetValue(uninsKeyName, string.Empty).ToString();
                         // Without the break, a later non-matching subkey would reset result to
                         // empty.
                         break;
@@ -191,7 +191,7 @@ namespace InstallRepair
                         {
                             Logger.WriteLog("Matching data found, returning...");
                             Logger.WriteLog("Value is " + aval);
-                            result = productKeyFromList.GetValue(uninsKeyName).ToString();
+                            result = productKeyFromList.GetValue(uninsKeyName, string.Empty).ToString();
                             break;
                         } else {
                             Logger.WriteLog("No matching Registry key found...");
