@@ -61,6 +61,9 @@ public class InstallRepairTests : IDisposable
         File.Delete(Log);
         Assert.Equal(new[] { $"msiexec [/x] [{src}WebView 2022.msi]", $"msiexec [/i] [{src}WebView 2022.msi]" },
             Run("REPAIR", "WebView", "1.2.3", "1"));
+        File.Delete(Log);
+        Entry("{B2}", "DisplayName", "WebView 2022", "DisplayVersion", "1.2.3");
+        Assert.Empty(Run("REPAIR", "WebView", "1.2.3"));
     }
 
     [Fact]
@@ -78,6 +81,10 @@ public class InstallRepairTests : IDisposable
         Assert.Equal(new[] { "cmd.exe [/C] [MsiExec.exe] [/X{1234-5678}] [/qn]" }, Run("UNINSTALL", "Address", "-", "1"));
         File.Delete(Log);
         Assert.Equal(new[] { "cmd.exe [/C] [MsiExec.exe] [/X{1234-5678}] [/passive]" }, Run("UNINSTALL", "Address"));
+        File.Delete(Log);
+        Entry("{C3}", "DisplayName", "Suite Address Manager");
+        Assert.Empty(Run("UNINSTALL", "Address"));
+        Assert.Contains("Uninstall string is empty", File.ReadAllText(RepairLog));
     }
 
     [Fact]
