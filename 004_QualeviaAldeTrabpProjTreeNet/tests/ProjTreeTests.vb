@@ -1,6 +1,6 @@
 Public Class ProjTreeTests
 
-    ''' <summary>P1 and the read rights: each tree kind from the database; a key denied in the rights drops its row.</summary>
+    ''' <summary>Each tree kind from the database, and the read rights: a key denied in the rights drops its row.</summary>
     <Theory>
     <InlineData(1100, "", "ST1,ST2,ST4,PR1,PR3,PR6,ST3,PR2,ST-1,PR4")>
     <InlineData(1100, "PR:P300", "ST1,ST2,ST4,PR1,PR6,ST3,PR2,ST-1,PR4")>
@@ -26,7 +26,7 @@ Public Class ProjTreeTests
         End Using
     End Sub
 
-    ''' <summary>P2: a saved ProNr filter chosen in the combo, then the filter dialog (ProNr, level, hide closed), then clearing the level.</summary>
+    ''' <summary>A saved ProNr filter chosen in the combo, then the filter dialog (ProNr, level, hide closed), then clearing the level.</summary>
     <Fact>
     Public Sub Filter()
         Neu("[Projektfilter]" & vbLf & "ALLGEMEIN=P3")
@@ -51,7 +51,7 @@ Public Class ProjTreeTests
     End Sub
 
     ''' <summary>
-    ''' P3 and the LFDNR rule: a level before/after the selected one goes to the midpoint with its neighbour (Archiv,
+    ''' The LFDNR rule: a level before/after the selected one goes to the midpoint with its neighbour (Archiv,
     ''' hidden, counts), or +1 without one; a sub-level goes after the last child. The new level is then deleted.
     ''' </summary>
     <Theory>
@@ -80,7 +80,7 @@ Public Class ProjTreeTests
         End Using
     End Sub
 
-    ''' <summary>P3: a new project goes into the level of the selected row (found from a project row upwards).</summary>
+    ''' <summary>A new project goes into the level of the selected row (found from a project row upwards).</summary>
     <Fact>
     Public Sub NeuesProjekt()
         Neu()
@@ -97,7 +97,7 @@ Public Class ProjTreeTests
         End Using
     End Sub
 
-    ''' <summary>P4: the take button returns the selected row's key with OK; closing saves the settings.</summary>
+    ''' <summary>The take button returns the selected row's key with OK; closing saves the settings.</summary>
     <Fact>
     Public Sub AuswahlUebernehmen()
         Neu()
@@ -111,7 +111,7 @@ Public Class ProjTreeTests
         Assert.NotEqual("", Bechwin_Eintrag("bp_ProjTreeNet", "FRMStartLocationSize", ""))
     End Sub
 
-    ''' <summary>P2: letters typed in the tree select the row that starts with them; the dialog's mnemonics (&amp;OK, &amp;Abbrechen) don't take them.</summary>
+    ''' <summary>Letters typed in the tree select the row that starts with them; the dialog's mnemonics (&amp;OK, &amp;Abbrechen) don't take them.</summary>
     <Fact>
     Public Sub TippenImBaumWaehltDieZeile()
         Neu()
@@ -129,7 +129,7 @@ Public Class ProjTreeTests
         End Using
     End Sub
 
-    ''' <summary>P2: the search finds a text inside a row ("contains"), also after the tree had the focus again.</summary>
+    ''' <summary>The search finds a text inside a row ("contains"), also after the tree had the focus again.</summary>
     <Fact>
     Public Sub SucheFindetTextInDerZeile()
         Neu()
