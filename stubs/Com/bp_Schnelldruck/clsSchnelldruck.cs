@@ -1,5 +1,5 @@
 // Stand-in for the quick-print COM server bp_Schnelldruck (a VB6 ActiveX DLL, class clsSchnelldruck; interop in
-// 009_bpSchnelldruck): prints the visible rows of one or two grids (VSFlexGrid stand-ins) under the header line and
+// bp_Schnelldruck/): prints the visible rows of one or two grids (VSFlexGrid stand-ins) under the header line and
 // the text before the grid, above the footer line, through a PrintDocument: in a PrintPreviewDialog, after a
 // PrintDialog, or straight into the file sAcrobatFileName (Mono's printing writes PostScript). Mono prints only
 // with a printer installed (CUPS).

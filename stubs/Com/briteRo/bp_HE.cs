@@ -1,4 +1,4 @@
-// Stand-in for the rich-text editor ActiveX control bp_HE of briteRo.ocx (interop declarations in 010_briteRo): a
+// Stand-in for the rich-text editor ActiveX control bp_HE of briteRo.ocx (interop declarations in briteRo/): a
 // RichTextBox whose document goes in and out as RTF bytes (MemToDoc/DocToMem), that reports user edits as Change
 // and Ctrl+S (the document written to sDateiname) as Saved to the advised event sink. Calls from other threads
 // are run on the control's thread.
