@@ -333,17 +333,17 @@ Friend NotInheritable Class Logic
     End Set
   End Property
 
-  Private _bNoThreat4He As Boolean
+  Private _bNoThread4He As Boolean
   ''' <summary>
   ''' Variable to supress some EventHandlers
   ''' </summary>
-  Public Property bNoThreat4He() As Boolean
+  Public Property bNoThread4He() As Boolean
     Get
-      Return _bNoThreat4He
+      Return _bNoThread4He
     End Get
     'variable to supress some EventHandlers
     Set(ByVal Value As Boolean)
-      _bNoThreat4He = Value
+      _bNoThread4He = Value
     End Set
   End Property
 #End Region
@@ -480,7 +480,7 @@ Friend NotInheritable Class Logic
 
     ' Any nonzero lastID counts as True. The flag is raised only when a row position has to be
     ' restored.
-    If lastID Then bNoThreat4He = True
+    If lastID Then bNoThread4He = True
 
     BindingSourceAdrSB.Position = 0 ' Mono: a position past the end of the next list breaks the bindings
     BindingSourceAdrSB.DataSource = BindingListAdrSbJoin
@@ -496,7 +496,7 @@ Friend NotInheritable Class Logic
     Else
       Me.SetSort("Suchname", System.ComponentModel.ListSortDirection.Ascending, "SB_Name",, lastID)
     End If
-    If lastID Then bNoThreat4He = False
+    If lastID Then bNoThread4He = False
     ' A view change drops the filter, so ReOpenDatabase_WithFilter no longer reapplies it.
     Me.LastFilterArgs = Nothing
 
@@ -557,7 +557,7 @@ Friend NotInheritable Class Logic
 
     Dim prop As New ListSortDescriptionCollection(lstSortProp.ToArray)
     ' Set around the sort and the repositioning; the flag is read by handlers to stay quiet.
-    bNoThreat4He = True
+    bNoThread4He = True
     BindingListAdrSbJoin.ApplySort(prop)
     ' Under On Error Resume Next, Err holds any failure since then, so the sort settings are
     ' stored only if every step succeeded.
@@ -575,7 +575,7 @@ Friend NotInheritable Class Logic
       End If
     End If
 
-    bNoThreat4He = False
+    bNoThread4He = False
   End Sub
 
 #Region "Event procedures of the writable properties"

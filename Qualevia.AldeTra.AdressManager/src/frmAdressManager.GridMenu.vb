@@ -470,7 +470,7 @@ errHand:
 
     ''' <summary>
     ''' The static bd keeps its value between calls. The long text is loaded on the UI thread when
-    ''' bNoThreat4He is set, otherwise on a new thread for each change. The additional-address list
+    ''' bNoThread4He is set, otherwise on a new thread for each change. The additional-address list
     ''' and the tab images are then refreshed for the new current record.
     ''' </summary>
     Private Sub BindingSourceAdrSB_CurrentChanged(sender As Object, e As EventArgs)
@@ -488,7 +488,7 @@ errHand:
         End If
 
 
-        If Logic.Instance.bNoThreat4He Then
+        If Logic.Instance.bNoThread4He Then
             UpdateHeAdr(adrID)
         Else
             Dim t As Thread = New Thread(AddressOf UpdateHeAdr)

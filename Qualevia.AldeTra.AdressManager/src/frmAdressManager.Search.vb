@@ -174,7 +174,7 @@ Partial Public Class frmAdressManager
                     UpdateHeZusAdr(Logic.Instance.BindingSourceAdrSB.Current.ID)
                 End If
             End If
-            Logic.Instance.bNoThreat4He = False
+            Logic.Instance.bNoThread4He = False
         End If
 
     End Sub
@@ -321,7 +321,7 @@ Partial Public Class frmAdressManager
     Private Sub ToolStripTextBoxSuchen_KeyDown(sender As Object, e As KeyEventArgs) Handles ToolStripTextBoxSuchen.KeyDown
 
         ' The flag is set on the first key press and reset in Leave once text was entered.
-        If Not Logic.Instance.bNoThreat4He Then Logic.Instance.bNoThreat4He = True
+        If Not Logic.Instance.bNoThread4He Then Logic.Instance.bNoThread4He = True
     End Sub
 
     Private Sub LetterPanel_SelectedIndexChanged(sender As Object, e As EventArgs)

@@ -42,7 +42,7 @@ Public Class frmLVSearch
         Me.Close()
     End Sub
 
-    Private Sub tralla(ByVal no As Short) Handles myLogic.Zahl
+    Private Sub myLogic_Zahl(ByVal no As Short) Handles myLogic.Zahl
 
         MsgBox(no)
 

@@ -167,7 +167,7 @@ L0:
         Dim Bereich As Long
         Dim BBorg As Long
         Dim BB As Long
-        Dim Teiler As Long
+        Dim Quotient As Long
         Dim Rest As Long
         Dim Buffer As String = ""
 
@@ -179,9 +179,9 @@ L0:
             BB = Val(Rest & Mid(ZahlString, Bereich, BBorg - Bereich + 1))
             If (BB >= Divisor) Then
 
-                Teiler = Int(BB / Divisor)
-                Rest = BB - (Teiler * Divisor)
-                Buffer = Buffer & Teiler
+                Quotient = Int(BB / Divisor)
+                Rest = BB - (Quotient * Divisor)
+                Buffer = Buffer & Quotient
                 Bereich = BBorg + 1
                 BBorg = Bereich
 
