@@ -189,7 +189,7 @@ Public Class FilterTree : Inherits TreeView
         dictChildNodes = New Dictionary(Of Integer, TreeNode)
         ' Entries with ParentID 0, including the three root entries, hang under this
         ' placeholder. The second pass can then attach them without a missing key.
-        dictChildNodes.Add(CInt(0), New TreeNode("ROOT"))
+        dictChildNodes.Add(0, New TreeNode("ROOT"))
 
         For Each dbEntry As cDbFilterEntry In dbEntries         ' alle DB-Einträge aus Table Filter_Definition durcharbeiten
             Try

@@ -1515,7 +1515,7 @@ L0:
         End If
         If NumericString12 = 1 Then
             If Val2Recieve Is Nothing Then
-                Val2Recieve = Convert.ToInt32(0)
+                Val2Recieve = 0
             Else
                 Val2Recieve = Convert.ToInt32(Val2Recieve)
             End If

@@ -19,7 +19,7 @@ Module ModC1FlexNet
     End Enum
     Public sperrFarbeFlex As Color = Color.LightGray
     Public entsperrFarbeFlex As Color = Color.White
-    Public entsperrFarbeFlexAlternate As Color = Color.FromArgb(CInt(255), CInt(255), CInt(192))
+    Public entsperrFarbeFlexAlternate As Color = Color.FromArgb(255, 255, 192)
 
     Public Function BuildSettingsStringOfFlex(parC1Flex As C1.Win.C1FlexGrid.C1FlexGrid) As String
 

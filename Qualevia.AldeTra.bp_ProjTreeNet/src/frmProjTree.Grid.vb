@@ -78,22 +78,22 @@ Partial Public Class frmProjTree
                             For Each ho As Hashtable In l
                                 ' Column values are looked up by their upper-case names. Empty or
                                 ' DBNull text columns become "".
-                                Dim lID As Int32 = CType(ho(CStr("IDAUF").ToUpper), Int32)
+                                Dim lID As Int32 = CType(ho("IDAUF".ToUpper), Int32)
                                 Dim strAuftrNr As String = ""
-                                If Not ho(CStr("sAufNr").ToUpper) Is Nothing AndAlso Not IsDBNull(ho(CStr("sAufNr").ToUpper)) Then
-                                    strAuftrNr = ho(CStr("sAufNr").ToUpper).ToString
+                                If Not ho("sAufNr".ToUpper) Is Nothing AndAlso Not IsDBNull(ho("sAufNr".ToUpper)) Then
+                                    strAuftrNr = ho("sAufNr".ToUpper).ToString
                                 End If
                                 Dim strUntNr As String = ""
-                                If Not ho(CStr("nUntNr").ToUpper) Is Nothing AndAlso Not IsDBNull(ho(CStr("nUntNr").ToUpper)) Then
-                                    strUntNr = ho(CStr("nUntNr").ToUpper).ToString
+                                If Not ho("nUntNr".ToUpper) Is Nothing AndAlso Not IsDBNull(ho("nUntNr".ToUpper)) Then
+                                    strUntNr = ho("nUntNr".ToUpper).ToString
                                 End If
                                 Dim strAufBez As String = ""
-                                If Not ho(CStr("sAufBez").ToUpper) Is Nothing AndAlso Not IsDBNull(ho(CStr("sAufBez").ToUpper)) Then
-                                    strAufBez = ho(CStr("sAufBez").ToUpper).ToString
+                                If Not ho("sAufBez".ToUpper) Is Nothing AndAlso Not IsDBNull(ho("sAufBez".ToUpper)) Then
+                                    strAufBez = ho("sAufBez".ToUpper).ToString
                                 End If
                                 Dim strSuchname As String = ""
-                                If Not ho(CStr("sSuchname").ToUpper) Is Nothing AndAlso Not IsDBNull(ho(CStr("sSuchname").ToUpper)) Then
-                                    strSuchname = ho(CStr("sSuchname").ToUpper).ToString
+                                If Not ho("sSuchname".ToUpper) Is Nothing AndAlso Not IsDBNull(ho("sSuchname".ToUpper)) Then
+                                    strSuchname = ho("sSuchname".ToUpper).ToString
                                 End If
 
                                 ' Key for the read check: the database file name without its path,
@@ -165,22 +165,22 @@ Partial Public Class frmProjTree
                             l = BPDBEngine.SetUpSELECT(strTmp, strP_U)
 
                             For Each ho As Hashtable In l
-                                Dim lID As Int32 = CType(ho(CStr("IDAUF").ToUpper), Int32)
+                                Dim lID As Int32 = CType(ho("IDAUF".ToUpper), Int32)
                                 Dim strAuftrNr As String = ""
-                                If Not ho(CStr("sAufNr").ToUpper) Is Nothing AndAlso Not IsDBNull(ho(CStr("sAufNr").ToUpper)) Then
-                                    strAuftrNr = ho(CStr("sAufNr").ToUpper).ToString
+                                If Not ho("sAufNr".ToUpper) Is Nothing AndAlso Not IsDBNull(ho("sAufNr".ToUpper)) Then
+                                    strAuftrNr = ho("sAufNr".ToUpper).ToString
                                 End If
                                 Dim strUntNr As String = ""
-                                If Not ho(CStr("nUntNr").ToUpper) Is Nothing AndAlso Not IsDBNull(ho(CStr("nUntNr").ToUpper)) Then
-                                    strUntNr = ho(CStr("nUntNr").ToUpper).ToString
+                                If Not ho("nUntNr".ToUpper) Is Nothing AndAlso Not IsDBNull(ho("nUntNr".ToUpper)) Then
+                                    strUntNr = ho("nUntNr".ToUpper).ToString
                                 End If
                                 Dim strAufBez As String = ""
-                                If Not ho(CStr("sAufBez").ToUpper) Is Nothing AndAlso Not IsDBNull(ho(CStr("sAufBez").ToUpper)) Then
-                                    strAufBez = ho(CStr("sAufBez").ToUpper).ToString
+                                If Not ho("sAufBez".ToUpper) Is Nothing AndAlso Not IsDBNull(ho("sAufBez".ToUpper)) Then
+                                    strAufBez = ho("sAufBez".ToUpper).ToString
                                 End If
                                 Dim strSuchname As String = ""
-                                If Not ho(CStr("sSuchname").ToUpper) Is Nothing AndAlso Not IsDBNull(ho(CStr("sSuchname").ToUpper)) Then
-                                    strSuchname = ho(CStr("sSuchname").ToUpper).ToString
+                                If Not ho("sSuchname".ToUpper) Is Nothing AndAlso Not IsDBNull(ho("sSuchname".ToUpper)) Then
+                                    strSuchname = ho("sSuchname".ToUpper).ToString
                                 End If
 
                                 Dim strSourceNameNoPath As String = OhnePfad(strTmp, False) & "__" & strAuftrNr & "." & strUntNr
@@ -208,18 +208,18 @@ Partial Public Class frmProjTree
                                     ZählungList = BPDBEngine.SetUpSELECT(strTmp, strP_U)
 
                                     For Each hZa As Hashtable In ZählungList
-                                        Dim lZaID As Int32 = CType(hZa(CStr("lIDZahl").ToUpper), Int32)
+                                        Dim lZaID As Int32 = CType(hZa("lIDZahl".ToUpper), Int32)
                                         Dim strKZ_A As String = ""
-                                        If Not hZa(CStr("sKZAZ").ToUpper) Is Nothing AndAlso Not IsDBNull(hZa(CStr("sKZAZ").ToUpper)) Then
-                                            strKZ_A = hZa(CStr("sKZAZ").ToUpper).ToString
+                                        If Not hZa("sKZAZ".ToUpper) Is Nothing AndAlso Not IsDBNull(hZa("sKZAZ".ToUpper)) Then
+                                            strKZ_A = hZa("sKZAZ".ToUpper).ToString
                                         End If
                                         Dim strZANr As String = ""
-                                        If Not hZa(CStr("nAZNr").ToUpper) Is Nothing AndAlso Not IsDBNull(hZa(CStr("nAZNr").ToUpper)) Then
-                                            strZANr = hZa(CStr("nAZNr").ToUpper).ToString
+                                        If Not hZa("nAZNr".ToUpper) Is Nothing AndAlso Not IsDBNull(hZa("nAZNr".ToUpper)) Then
+                                            strZANr = hZa("nAZNr".ToUpper).ToString
                                         End If
                                         Dim strBezAz As String = ""
-                                        If Not hZa(CStr("sAZBez").ToUpper) Is Nothing AndAlso Not IsDBNull(hZa(CStr("sAZBez").ToUpper)) Then
-                                            strBezAz = hZa(CStr("sAZBez").ToUpper).ToString
+                                        If Not hZa("sAZBez".ToUpper) Is Nothing AndAlso Not IsDBNull(hZa("sAZBez".ToUpper)) Then
+                                            strBezAz = hZa("sAZBez".ToUpper).ToString
                                         End If
 
                                         ' A payment's key extends its order's key with "__", kind
@@ -568,8 +568,8 @@ Partial Public Class frmProjTree
                             tbl = BPDBEngine.SetUpSELECT(New cBaseProjekt().FullDatabaseName, strSQLTmp)
                             If tbl IsNot Nothing AndAlso tbl.Count > 0 Then
                                 Dim ho As Hashtable = tbl(0)
-                                If Not IsDBNull(ho(CStr("NEXTLFDNR").ToUpper)) Then
-                                    Dim lNextLFDNR As Double = CDbl(ho(CStr("NEXTLFDNR").ToUpper))
+                                If Not IsDBNull(ho("NEXTLFDNR".ToUpper)) Then
+                                    Dim lNextLFDNR As Double = CDbl(ho("NEXTLFDNR".ToUpper))
                                     ' A neighbour value of 0 or less is ignored, which keeps the
                                     ' +1 or half value computed above.
                                     If lNextLFDNR > 0 Then

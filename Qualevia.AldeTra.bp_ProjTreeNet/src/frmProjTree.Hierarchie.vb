@@ -171,7 +171,7 @@ Partial Public Class frmProjTree
 
                             ' Read the parent's id before the rebuild, because exactRow and its
                             ' node belong to the grid that fensterNeuaufbau replaces.
-                            Dim reloadedString = CStr(exactRow.Node.Parent.Row.UserData.ToString())
+                            Dim reloadedString = exactRow.Node.Parent.Row.UserData.ToString()
 
                             Dim lfdnrToDelete As Integer = int_StrukturID
                             Dim strSQL As String = ""
