@@ -346,7 +346,7 @@ errExit:
 
         selAdrID = Logic.Instance.BindingSourceAdrSB.Current.id
         frmKatSelector.AddressID = adrID
-        frmKatSelector.KatSelectionMode = 1             '(nur LB)
+        frmKatSelector.KatSelectionMode = Qualevia.AldeTra.AdressManager.Components.KatView.frmKatSelect.KatSelectionModeEnum.LB             '(nur LB)
         If frmKatSelector.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
 
             For Each clickedRow In MyBechFlex.Rows.Selected

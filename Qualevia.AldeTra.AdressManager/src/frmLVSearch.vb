@@ -139,11 +139,11 @@ Public Class frmLVSearch
         FlexAdr.TextMatrix(6, 3) = "EMail:"
         FlexAdr.TextMatrix(7, 3) = "Internet:"
 
-        FlexAdr.ColAlignment(1) = 1 'links
-        FlexAdr.ColAlignment(3) = 1 'links
+        FlexAdr.ColAlignment(1) = C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignLeftCenter 'links
+        FlexAdr.ColAlignment(3) = C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignLeftCenter 'links
 
-        FlexAdr.ColAlignment(2) = 1 'links
-        FlexAdr.ColAlignment(4) = 1 'links
+        FlexAdr.ColAlignment(2) = C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignLeftCenter 'links
+        FlexAdr.ColAlignment(4) = C1.Win.C1FlexGrid.Classic.AlignmentSettings.flexAlignLeftCenter 'links
 
         FlexAdr.TextMatrix(1, 2) = vTitel
         FlexAdr.TextMatrix(2, 2) = Logic.Instance.BindingSourceAdrSB.Current.Bezeichnung
