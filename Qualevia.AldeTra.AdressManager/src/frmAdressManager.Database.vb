@@ -167,7 +167,7 @@ Partial Public Class frmAdressManager
                     AdressID = list(1) ' Zum Positionieren
                     DatabasePath = list(2) ' Zum Wechseln der Datenbank
                     ViewMode = list(3)
-                    SBIDwanted = list(4) ' Nr. 3496
+                    SBIDwanted = list(4)
                     If list.Length > 5 Then Caption = list(5)
 
                     Dim strDbPath = list(2)
