@@ -10,10 +10,10 @@ static class Program
     static void Main(string[] args)
     {
         var ax = new Axbp_Projekt { Dock = DockStyle.Fill };
-        ((System.ComponentModel.ISupportInitialize)ax).BeginInit();
+        ax.BeginInit();
         var frm = new Form { Text = "Axbp_Projekt", Width = 420, Height = 300 };
         frm.Controls.Add(ax);
-        ((System.ComponentModel.ISupportInitialize)ax).EndInit();
+        ax.EndInit();
         ax.Change += (s, e) => Console.WriteLine("Change: lProjID=" + e.lProjID);
         ax.ProjektSaved += (s, e) => Console.WriteLine($"ProjektSaved: lId={e.lId} sProNr={e.sProNr} sProBez={e.sProBez} bNeu={e.bNeu} bNrChanged={e.bNrChanged} bBezChanged={e.bBezChanged} bGroesseChanged={e.bGroesseChanged} sD={e.sD}");
         ax.ErrorLoad += (s, e) => Console.WriteLine("ErrorLoad: " + ((Exception)e.oErr).Message);

@@ -127,15 +127,15 @@ namespace C1.Win.C1FlexGrid
         internal CellStyleCollection()
         {
             for (int i = 0; i < styles.Length; i++) styles[i] = new CellStyle();
-            styles[0].BackColor = SystemColors.Window; styles[0].ForeColor = SystemColors.WindowText;
-            styles[2].BackColor = SystemColors.Control; styles[2].ForeColor = SystemColors.ControlText;
-            styles[3].BackColor = SystemColors.Highlight; styles[3].ForeColor = SystemColors.HighlightText;
+            Normal.BackColor = SystemColors.Window; Normal.ForeColor = SystemColors.WindowText;
+            Fixed.BackColor = SystemColors.Control; Fixed.ForeColor = SystemColors.ControlText;
+            Highlight.BackColor = SystemColors.Highlight; Highlight.ForeColor = SystemColors.HighlightText;
         }
         public CellStyle this[CellStyleEnum e] => styles[(int)e];
-        public CellStyle Normal => styles[0];
-        public CellStyle Alternate => styles[1];
-        public CellStyle Fixed => styles[2];
-        public CellStyle Highlight => styles[3];
+        public CellStyle Normal => this[CellStyleEnum.Normal];
+        public CellStyle Alternate => this[CellStyleEnum.Alternate];
+        public CellStyle Fixed => this[CellStyleEnum.Fixed];
+        public CellStyle Highlight => this[CellStyleEnum.Highlight];
     }
 
     public class GridTree

@@ -62,7 +62,7 @@ namespace C1.Win.C1Ribbon
         }
 
         protected virtual ToolStripItem CreateView(bool inMenu, Action<RibbonItem> clicked) =>
-            inMenu ? new ToolStripMenuItem() : (ToolStripItem)new ToolStripButton();
+            inMenu ? new ToolStripMenuItem() : new ToolStripButton();
 
         internal IEnumerable<ToolStripItem> Views => views.Where(v => !v.IsDisposed).ToList();
 
@@ -178,7 +178,7 @@ namespace C1.Win.C1Ribbon
 
         protected override ToolStripItem CreateView(bool inMenu, Action<RibbonItem> clicked)
         {
-            ToolStripDropDownItem v = inMenu ? new ToolStripMenuItem() : (ToolStripDropDownItem)new ToolStripDropDownButton();
+            ToolStripDropDownItem v = inMenu ? new ToolStripMenuItem() : new ToolStripDropDownButton();
             v.Tag = clicked;
             Fill(v.DropDownItems, Items, true, clicked);
             return v;

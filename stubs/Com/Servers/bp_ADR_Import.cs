@@ -17,13 +17,13 @@ namespace bp_ADR_Import
     {
         public void StartImport(string sDatei)
         {
-            string sText;
+            string sQuelldatei;
             using (var dlg = new OpenFileDialog { Title = "Adressen importieren", Filter = "Text mit Tabulatoren (*.txt;*.tab)|*.txt;*.tab|alle Dateien (*.*)|*.*" })
             {
                 if (dlg.ShowDialog() != DialogResult.OK) return;
-                sText = dlg.FileName;
+                sQuelldatei = dlg.FileName;
             }
-            string[] zeilen = File.ReadAllLines(sText, Encoding.UTF8);
+            string[] zeilen = File.ReadAllLines(sQuelldatei, Encoding.UTF8);
             if (zeilen.Length == 0) return;
             int n = 0;
             using (SqliteConnection con = Hilfe.Oeffnen(sDatei))
@@ -54,7 +54,7 @@ namespace bp_ADR_Import
                         {
                             string v = i < w.Length ? w[i] : "";
                             bool bText = spalten[kopf[i]].Contains("TEXT") || spalten[kopf[i]].Contains("CHAR") || spalten[kopf[i]].Contains("MEMO");
-                            cmd.Parameters.AddWithValue("@p" + i, v == "" && !bText ? (object)DBNull.Value : v);
+                            cmd.Parameters.AddWithValue("@p" + i, v == "" && !bText ? DBNull.Value : v);
                         }
                         cmd.ExecuteNonQuery();
                     }

@@ -10,7 +10,7 @@ namespace briteRo.Ocx
 {
     public class bp_HE : RichTextBox
     {
-        static readonly Encoding Bytes = Encoding.GetEncoding(28591);
+        static readonly Encoding Latin1 = Encoding.GetEncoding(28591);
         bool loading;
 
         /// <summary>The handle is made on the creating thread, so that calls from other threads can be handed to it.</summary>
@@ -34,7 +34,7 @@ namespace briteRo.Ocx
         /// <summary>Loads the RTF (or plain text) in abyte, replacing the document or appended to it; false when abyte is empty.</summary>
         public bool MemToDoc(ref Array abyte, bool bAppend = false)
         {
-            var s = Bytes.GetString((byte[])abyte ?? new byte[0]);
+            var s = Latin1.GetString((byte[])abyte ?? new byte[0]);
             return OnUi(() =>
             {
                 Load(() =>
@@ -49,7 +49,7 @@ namespace briteRo.Ocx
 
         public bool DocToMem(ref Array abyte)
         {
-            abyte = Bytes.GetBytes(OnUi(() => Rtf));
+            abyte = Latin1.GetBytes(OnUi(() => Rtf));
             return true;
         }
 
