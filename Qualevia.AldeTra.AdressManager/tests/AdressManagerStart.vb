@@ -47,7 +47,6 @@ Friend Module AdressManagerStart
         Return f
     End Function
 
-    ''' <summary>Raises Activated as the window manager does when the window gets the focus (Xvfb has none).</summary>
     ''' <summary>A click on a ribbon item as the ribbon makes it (a toggle button toggles first).</summary>
     Friend Sub Klicke(parItem As C1.Win.C1Ribbon.RibbonItem)
         parItem.GetType().GetMethod("PerformClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(parItem, Nothing)
@@ -70,6 +69,7 @@ Friend Module AdressManagerStart
         t.Dispose()
     End Sub
 
+    ''' <summary>Raises Activated as the window manager does when the window gets the focus (Xvfb has none).</summary>
     Friend Sub Aktiviere(f As Form)
         GetType(Form).GetMethod("OnActivated", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {EventArgs.Empty})
     End Sub

@@ -6,8 +6,8 @@ Imports C1.Win.C1Ribbon
 ''' long texts, colour markers, categories and search codes, checked in the database and after a new start.
 ''' </summary>
 Public Class EditJobsTests
-    ''' <summary>Raises parEreignis ("LostFocus", "Leave") on the control as leaving it does.</summary>
-    Private Shared Sub Verlasse(parControl As Control, Optional parEreignis As String = "LostFocus")
+    ''' <summary>Raises parEreignis ("LostFocus", "Leave", "GotFocus") on the control as the focus moving does.</summary>
+    Private Shared Sub LoeseAus(parControl As Control, Optional parEreignis As String = "LostFocus")
         GetType(Control).GetMethod("On" & parEreignis, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(parControl, {EventArgs.Empty})
     End Sub
 
@@ -38,7 +38,7 @@ Public Class EditJobsTests
         Dim f As frmAdressManager = Starte()
         Klicke(f.RibbonButton_NewAddress)
         f.TextBoxName1.Text = "Gamma Elektro und Sanitaer GmbH"
-        Verlasse(f.TextBoxName1)
+        LoeseAus(f.TextBoxName1)
         Assert.Equal("Gamma Elektro und Sanitae", f.TextBoxSuchname.Text) ' the first 25 characters
         f.Close()
         Assert.Equal("3|Gamma Elektro und Sanitae", Wert("SELECT AdrNr, Suchname FROM ADR WHERE Name1 = 'Gamma Elektro und Sanitaer GmbH'"))
@@ -56,10 +56,10 @@ Public Class EditJobsTests
         Assert.Equal(2, f.MyBechFlex.Rows.Count)
         Assert.True(f.splitGridEdit.Enabled)
         f.TextBoxName1.Text = "Mueller Bau GmbH"
-        Verlasse(f.TextBoxName1)
+        LoeseAus(f.TextBoxName1)
         Klicke(f.RibbonButton_NewAddress)
         f.TextBoxName1.Text = "Schmidt Elektro"
-        Verlasse(f.TextBoxName1)
+        LoeseAus(f.TextBoxName1)
         f.Close()
         Assert.Equal("1|Mueller Bau GmbH", Wert("SELECT AdrNr, Suchname FROM ADR WHERE Name1 = 'Mueller Bau GmbH'"))
         Assert.Equal("2|Schmidt Elektro", Wert("SELECT AdrNr, Suchname FROM ADR WHERE Name1 = 'Schmidt Elektro'"))
@@ -123,16 +123,16 @@ Public Class EditJobsTests
         f.TabEdit.SelectedTab = f.TabPageSB
         Klicke(f.RibbonButton_MovePrevious_Record) ' ALPHA, without SB
         Assert.Equal("|False", f.TextBox_SB_Name.Text & "|" & f.CheckBox_SB_AktSB.Checked)
-        Verlasse(f.TextBox_SB_Name, "GotFocus")
-        Verlasse(f.TextBox_SB_Name)
+        LoeseAus(f.TextBox_SB_Name, "GotFocus")
+        LoeseAus(f.TextBox_SB_Name)
         Klicke(f.RibbonButton_MoveNext_Record)
         f.Close()
         Assert.Equal("1|Hans Beta", Wert("SELECT COUNT(*), MIN(SB_Name) FROM SB"))
         f = Starte(parAdressID:="2")
         f.TabEdit.SelectedTab = f.TabPageSB
-        Verlasse(f.TextBox_SB_Name, "GotFocus")
+        LoeseAus(f.TextBox_SB_Name, "GotFocus")
         f.TextBox_SB_Name.Text = "Eva Klein"
-        Verlasse(f.TextBox_SB_Name)
+        LoeseAus(f.TextBox_SB_Name)
         f.Close()
         Assert.Equal("2|Eva Klein", Wert("SELECT SB_AdrID, SB_Name FROM SB WHERE SB_ID > 1"))
     End Sub
@@ -143,7 +143,7 @@ Public Class EditJobsTests
         Dim f As frmAdressManager = Starte(parAdressID:="2") ' ALPHA, without SB
         Klicke(f.RibbonButton_SBneu)
         f.TextBox_SB_Name.Text = "Eva Klein"
-        Verlasse(f.TextBox_SB_Name) ' saves
+        LoeseAus(f.TextBox_SB_Name) ' saves
         Assert.Equal("1", Wert("SELECT COUNT(*) FROM SB WHERE SB_AdrID = 2"))
         Dim sbId As String = Wert("SELECT SB_ID FROM SB WHERE SB_AdrID = 2 AND SB_Name = 'Eva Klein'")
 
@@ -167,13 +167,13 @@ Public Class EditJobsTests
             Klicke(f.RibbonButton_SBneu)
             Assert.Equal({"Neuer Sachbearbeiter", "True"}, {f.TextBox_SB_Name.Text, CStr(f.GroupBox2.Enabled)})
             f.TextBox_SB_Name.Text = sName
-            Verlasse(f.TextBox_SB_Name) ' saves
+            LoeseAus(f.TextBox_SB_Name) ' saves
         Next
         Assert.Equal({"Hans Meier", "Eva Klein"}, f.ListBoxSB.Items.Cast(Of Object).Select(Function(x) f.ListBoxSB.GetItemText(x)))
         Klicke(f.RibbonToggleButton_SBview) ' a third one in the contact-person view, then the row of BETA with its one SB
         Klicke(f.RibbonButton_SBneu)
         f.TextBox_SB_Name.Text = "Otto Dritt"
-        Verlasse(f.TextBox_SB_Name)
+        LoeseAus(f.TextBox_SB_Name)
         Klicke(f.RibbonButton_MoveLast_Record)
         Assert.Equal("Hans Beta", f.TextBox_SB_Name.Text)
         f.Close()
@@ -193,7 +193,7 @@ Public Class EditJobsTests
 
         Warte()
         Editor(f.PanelLangTextZus).AppendText("Anlieferung nur vormittags")
-        Verlasse(CType(f.PanelLangTextZus.Controls(0), ctrlHeHost).briteRo, "Leave")
+        LoeseAus(CType(f.PanelLangTextZus.Controls(0), ctrlHeHost).briteRo, "Leave")
         Assert.Contains("Anlieferung nur vormittags", Wert("SELECT Bemerkung FROM ADR WHERE ID = " & id))
 
         Klicke(f.RibbonButton_ZusAdrDelete)
@@ -298,13 +298,13 @@ Public Class EditJobsTests
         Dim f As frmAdressManager = Starte()
         Klicke(f.RibbonButton_NewAddress)
         f.TextBoxName1.Text = "Delta Dach"
-        Verlasse(f.TextBoxName1)
+        LoeseAus(f.TextBoxName1)
         Assert.Equal("", f.TextBoxSuchname.Text)
         f.TextBoxName2.Text = "Dachdeckerei"
-        Verlasse(f.TextBoxName2)
+        LoeseAus(f.TextBoxName2)
         Assert.Equal("Dachdeckerei", f.TextBoxSuchname.Text)
         f.TextBoxName2.Text = "Spenglerei"
-        Verlasse(f.TextBoxName2)
+        LoeseAus(f.TextBoxName2)
         Assert.Equal("Dachdeckerei", f.TextBoxSuchname.Text)
         f.Close()
     End Sub

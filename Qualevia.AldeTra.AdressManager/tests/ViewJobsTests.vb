@@ -1,6 +1,6 @@
 Imports System.Reflection
 
-''' <summary>Issue 12: views, navigation, search, letter bar, filter tree, sorting, grid layout, options, LV overview, project sums.</summary>
+''' <summary>Views, navigation, search, letter bar, filter tree, sorting, grid layout, options, LV overview, project sums.</summary>
 Public Class ViewJobsTests
 
     ''' <summary>A click (left unless told) on the tree node with that text, as the tree view raises it.</summary>
