@@ -1,4 +1,4 @@
-// Stand-in for the rich-text editor ActiveX control bp_HE of briteRo.ocx (interop declarations in 010_briteRo): a
+// Stand-in for the rich-text editor ActiveX control bp_HE of briteRo.ocx (interop declarations in briteRo/): a
 // RichTextBox whose document goes in and out as RTF bytes (MemToDoc/DocToMem), that reports user edits as Change
 // and Ctrl+S (the document written to sDateiname) as Saved to the advised event sink. Calls from other threads
 // are run on the control's thread.
@@ -10,7 +10,7 @@ namespace briteRo.Ocx
 {
     public class bp_HE : RichTextBox
     {
-        static readonly Encoding Bytes = Encoding.GetEncoding(28591);
+        static readonly Encoding Latin1 = Encoding.GetEncoding(28591);
         bool loading;
 
         /// <summary>The handle is made on the creating thread, so that calls from other threads can be handed to it.</summary>
@@ -34,7 +34,7 @@ namespace briteRo.Ocx
         /// <summary>Loads the RTF (or plain text) in abyte, replacing the document or appended to it; false when abyte is empty.</summary>
         public bool MemToDoc(ref Array abyte, bool bAppend = false)
         {
-            var s = Bytes.GetString((byte[])abyte ?? new byte[0]);
+            var s = Latin1.GetString((byte[])abyte ?? new byte[0]);
             return OnUi(() =>
             {
                 Load(() =>
@@ -49,7 +49,7 @@ namespace briteRo.Ocx
 
         public bool DocToMem(ref Array abyte)
         {
-            abyte = Bytes.GetBytes(OnUi(() => Rtf));
+            abyte = Latin1.GetBytes(OnUi(() => Rtf));
             return true;
         }
 
