@@ -553,12 +553,12 @@ Partial Public Class frmProjTree
 
         If parMitStruIdIst_0 = True Then
             ' Adding 0 to the IN list takes in projects with StrukturID 0. NULL never matches an
-            ' IN list, so those rows stay out.
+            ' IN list, so those rows are taken in with IS NULL below.
             strSubstrukIdsParent = strSubstrukIdsParent & ", 0"
         End If
 
         If strSubstrukIdsParent.Trim <> "" Then
-            strResult = "([Projekt].[StrukturId] IN (" & strSubstrukIdsParent & ")) "
+            strResult = "([Projekt].[StrukturId] IN (" & strSubstrukIdsParent & ")" & If(parMitStruIdIst_0, " OR [Projekt].[StrukturId] IS NULL", "") & ") "
         Else
             strResult = ""
         End If

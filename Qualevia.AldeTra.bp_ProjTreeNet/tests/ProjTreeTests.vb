@@ -151,7 +151,7 @@ Public Class ProjTreeTests
         Neu()
         Assert.Equal("2, 4, 3, 5", GetAllSubStrukIds(1, True, Nothing))
         Using f As New frmProjTree
-            Assert.Equal("([Projekt].[StrukturId] IN (2, 4, 0)) ", f.GetProHutWhereClause(2, True))
+            Assert.Equal("([Projekt].[StrukturId] IN (2, 4, 0) OR [Projekt].[StrukturId] IS NULL) ", f.GetProHutWhereClause(2, True))
         End Using
     End Sub
 
