@@ -141,16 +141,17 @@ Partial Public Class frmProjTree
                             End If
                         End If
                         currProj = aCaption
-                        ' Setting the method key to the bare project number forces the check below
-                        ' to add the first method row of this project. For example, "P1" differs
-                        ' from "P1DIN06". A null or empty method name leaves both keys equal, so
-                        ' no method row is added for it.
-                        currProjKG = aCaption
+                        ' Setting the method key to the project number followed by a null character
+                        ' forces the check below to add the first method row of this project. For
+                        ' example, "P1" & vbNullChar differs from "P1DIN06", and also from "P1" when
+                        ' the method name is null or empty.
+                        currProjKG = aCaption & vbNullChar
                     End If
                 End If
 
                 If currProjKG <> anDBEntry.Item("PROJEKTNR".ToUpper).ToString & _
-                    anDBEntry.Item("BKBNETNACHLBODERDIN".ToUpper).ToString Then
+                    anDBEntry.Item("BKBNETNACHLBODERDIN".ToUpper).ToString AndAlso _
+                    currProj = anDBEntry.Item("PROJEKTNR".ToUpper).ToString Then
                     ' zuerst einmal für die Vorkalk
                     If UserHatLeseBerechtigungFromDic( _
                         "KS", _
