@@ -220,9 +220,10 @@ Partial Public Class frmProjTree
 
                 bProjBerechtigt = False
 
-                ' Version rows are checked against the plain project right again, not against the
+                ' Version rows are checked against the plain project right again and against the
                 ' BP3KS right of their group.
-                If UserHatLeseBerechtigungFromDic("PR", CurrentDict("PROJEKTNR").ToString(), Nothing, bProjBerechtigt) Then
+                If UserHatLeseBerechtigungFromDic("PR", CurrentDict("PROJEKTNR").ToString(), Nothing, bProjBerechtigt) AndAlso
+                       UserHatLeseBerechtigungFromDic("PR", CurrentDict("PROJEKTNR").ToString() & ".BP3KS", Nothing, bProjBerechtigt) Then
 
                     ProjektId = CInt(CurrentDict("PROJEKTID"))
                     ProjektNummer = CurrentDict("PROJEKTNR").ToString
@@ -382,13 +383,15 @@ Partial Public Class frmProjTree
             Call fill_Struktur(False)
 
             TempList = BPDBEngine.SetUpSELECT(TempProjekt.FullDatabaseName, QueryString)
-            ' No row is skipped as a duplicate, so a project with several TabProRb rows is added
-            ' once per row.
+            ' Duplicate rows are skipped, so a project with several TabProRb rows is added
+            ' only once.
+            Dim AddedProjekte As New HashSet(Of Integer)
             For Each CurrentDict As Hashtable In TempList
                 If UserHatLeseBerechtigungFromDic("PR", CurrentDict("PROJEKTNR").ToString(), Nothing, False) Then
                     ' Both the project right and the room book right on "<ProNr>.BP3RB" are
                     ' required. Missing either skips the row.
-                    If UserHatLeseBerechtigungFromDic("RB", CurrentDict("PROJEKTNR").ToString() & ".BP3RB", Nothing, False) Then
+                    If UserHatLeseBerechtigungFromDic("RB", CurrentDict("PROJEKTNR").ToString() & ".BP3RB", Nothing, False) AndAlso
+                           AddedProjekte.Add(CInt(CurrentDict("PROJEKTID"))) Then
                         Dim ProjektId As Integer = CInt(CurrentDict("PROJEKTID"))
                         Dim ProjektNummer As String = CurrentDict("PROJEKTNR").ToString
                         Dim ProjektBezeichnung As String = ""
@@ -475,9 +478,11 @@ Partial Public Class frmProjTree
 
         Try
             TempList = BPDBEngine.SetUpSELECT(TempProjekt.FullDatabaseName, QueryString)
+            Dim AddedProjekte As New HashSet(Of Integer)
             For Each CurrentDict As Hashtable In TempList
                 If UserHatLeseBerechtigungFromDic("PR", CurrentDict("PROJEKTNR").ToString(), Nothing, False) Then
-                    If UserHatLeseBerechtigungFromDic("RB", CurrentDict("PROJEKTNR").ToString() & ".BP3RB", Nothing, False) Then
+                    If UserHatLeseBerechtigungFromDic("RB", CurrentDict("PROJEKTNR").ToString() & ".BP3RB", Nothing, False) AndAlso
+                           AddedProjekte.Add(CInt(CurrentDict("PROJEKTID"))) Then
                         Dim ProjektId As Integer = CInt(CurrentDict("PROJEKTID"))
                         Dim ProjektNummer As String = CurrentDict("PROJEKTNR").ToString
                         Dim ProjektBezeichnung As String = ""
