@@ -100,7 +100,7 @@ Partial Public Class frmProjTree
                 ' The LV right is checked on every row, apart from the project check. Its key is
                 ' ProNr, "__", LVNr and ".BP3LV", e.g. "P100__01.BP3LV".
                 Dim UserHatBerechtigung2 As Boolean = UserHatLeseBerechtigungFromDic("LV", hshLV.Item("PROJEKTNR".ToUpper).ToString & "__" & hshLV.Item("LVHEADERLVNR".ToUpper).ToString & ".BP3LV", Nothing, False)
-                If UserHatBerechtigung2 Then
+                If UserHatBerechtigung2 AndAlso protNr = hshLV.Item("PROJEKTNR".ToUpper).ToString Then
                     'Vorsicht! Die Property ist der eigentliche Schlüssel!
                     Dim intProjektID As Integer = hshLV.Item("PROJEKTID".ToUpper)
                     Dim lclProjekt As String = hshLV.Item("PROJEKTNR".ToUpper).ToString
@@ -262,15 +262,15 @@ Partial Public Class frmProjTree
                                 Me.C1FlexGrid1.Item(Me.C1FlexGrid1.Rows.Count - 1, treeColumnInGrid) = lclProjekt & "   " & projBez
                                 Me.C1FlexGrid1.Rows(Me.C1FlexGrid1.Rows.Count - 1).UserData = "PR" & lclProjektNr
                                 Me.C1FlexGrid1.SetCellImage(Me.C1FlexGrid1.Rows.Count - 1, treeColumnInGrid, Me.ImageList1.Images.Item(4))
+                                rowIndexPreviousLV = Me.C1FlexGrid1.Rows.Count - 1
                             Else
                                 ' LastChild keeps projects in query order inside a folder, i.e. by
                                 ' ProNr.
                                 Dim NewNode1 As C1.Win.C1FlexGrid.Node = myRowST1.Node.AddNode(NodeTypeEnum.LastChild, lclProjekt & "   " & projBez)
                                 NewNode1.Row.UserData = "PR" & lclProjektNr
                                 Me.C1FlexGrid1.SetCellImage(NewNode1.Row.Index, treeColumnInGrid, Me.ImageList1.Images.Item(4))
-                                ' Only this branch records the parent row. LV rows are hung under
-                                ' rowIndexPreviousLV, which starts at 0 and does not change when
-                                ' the project goes in as a top-level row.
+                                ' Both branches record the parent row. LV rows are hung under
+                                ' rowIndexPreviousLV.
                                 rowIndexPreviousLV = NewNode1.Row.Index
 
                             End If
@@ -281,7 +281,7 @@ Partial Public Class frmProjTree
                     End If
                 End If
                 Dim UserHatBerechtigung2 As Boolean = UserHatLeseBerechtigungFromDic("LV", hshLV.Item("PROJEKTNR".ToUpper).ToString & "__" & hshLV.Item("LVHEADERLVNR".ToUpper).ToString & ".BP3LV", Nothing, False)
-                If UserHatBerechtigung2 Then
+                If UserHatBerechtigung2 AndAlso protNr = hshLV.Item("PROJEKTNR".ToUpper).ToString Then
                     'Vorsicht! Die Property ist der eigentliche Schlüssel!
                     Dim lclProjektNr As Integer = hshLV.Item("PROJEKTID".ToUpper)
                     Dim lclProjekt As String = hshLV.Item("PROJEKTNR".ToUpper).ToString
