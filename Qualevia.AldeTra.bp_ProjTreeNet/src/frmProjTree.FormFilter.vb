@@ -342,10 +342,10 @@ Partial Public Class frmProjTree
                 End If
             End If
 
-            myfil.Dispose()
-            myfil = Nothing
-
         End If
+
+        myfil.Dispose()
+        myfil = Nothing
 
     End Sub
 
