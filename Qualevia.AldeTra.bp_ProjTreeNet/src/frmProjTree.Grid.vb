@@ -67,7 +67,7 @@ Partial Public Class frmProjTree
                     strP_U += "FROM tblAuftrag "
                     strP_U += "ORDER BY sAufNr, nUntNr "
 
-                    ' Any error while reading the project database ends the load silently. Orders
+                    ' Any error while reading the project database ends the load with a message. Orders
                     ' added up to that point stay in the tree, and because the placeholder is
                     ' already gone, opening the node again does not retry.
                     Try
@@ -122,7 +122,7 @@ Partial Public Class frmProjTree
 
                         End If
                     Catch ex As Exception
-
+                        MsgBox(ex.Message, MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal, Trt("Hinweis"))
                     End Try
 
                 End If
@@ -251,7 +251,7 @@ Partial Public Class frmProjTree
 
                         End If
                     Catch ex As Exception
-
+                        MsgBox(ex.Message, MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal, Trt("Hinweis"))
                     End Try
 
                 End If
@@ -525,7 +525,7 @@ Partial Public Class frmProjTree
                         Exit Sub
                     End If
 
-                    Dim frmNeueHierarchie As New frmNeueHierarchie
+                    Using frmNeueHierarchie As New frmNeueHierarchie
                     frmNeueHierarchie.BinNeueHierarchieEinfuegen = True
                     frmNeueHierarchie.ShowDialog(Me)
                     ' The parent is never Nothing here, because top-level rows were rejected
@@ -616,6 +616,7 @@ Partial Public Class frmProjTree
                             End With
                         End If
                     End If
+                    End Using
                 End If
             End If
         End With
