@@ -860,8 +860,8 @@ Public Class FilterTree : Inherits TreeView
                 MsgBox(Trt("ID: ") & SelectedFilter.dbEntry.ID.ToString & Trt("   ParentID: ") & SelectedFilter.dbEntry.ParentID.ToString())
             End If
         ElseIf e.KeyCode = Keys.F4 Then
-            If SelectedNode IsNot Nothing AndAlso SelectedNode.Tag IsNot Nothing Then
-                ' A string tag on a Langtext node makes this cast throw.
+            If SelectedNode IsNot Nothing AndAlso TypeOf SelectedNode.Tag Is cFilterBase Then
+                ' A string tag on a Langtext node is not a filter and shows nothing.
                 filter = DirectCast(SelectedNode.Tag, cFilterBase)
                 Using frm As New Form()
                     frm.Size = New Size(1500, 100)
