@@ -213,7 +213,7 @@ Module ModC1FlexNet
                     'erst mal überprüfen, ob das Element überhaupt Visible ist
                     If parC1Flex.Rows(I).IsVisible Then
 
-                        For j = parC1Flex.Col To parC1Flex.ColSel
+                        For j = Math.Min(parC1Flex.Col, parC1Flex.ColSel) To Math.Max(parC1Flex.Col, parC1Flex.ColSel)
                             If parC1Flex.Cols(j).IsVisible AndAlso parC1Flex.Cols(j).Width <> 0 Then
                                 ' Display text is used, so the copy matches what the grid shows.
                                 ' Hidden and zero-width columns are left out.
@@ -237,7 +237,7 @@ Module ModC1FlexNet
         Else
             ' If cell (0,0) has text, column 0 is included in the copy. Otherwise copying starts
             ' at column 1.
-            If parC1Flex.Rows(0)(0).ToString() <> "" Then
+            If Convert.ToString(parC1Flex.Rows(0)(0)) <> "" Then
                 firstRow = 0
             Else
                 firstRow = 1
@@ -413,6 +413,10 @@ L1:
 
         parForm.Controls.Remove(vsFlex1)
         vsFlex1 = Nothing
+        If vsFlex2 IsNot Nothing Then
+            parForm.Controls.Remove(vsFlex2)
+            vsFlex2 = Nothing
+        End If
 
         parForm.Cursor = Cursors.Default
 
