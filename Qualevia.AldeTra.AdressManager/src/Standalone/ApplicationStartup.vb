@@ -121,7 +121,7 @@ Namespace Standalone
                                  MsgBoxStyle.Information, Trt("AdrManager.4.5.2.dll"))
                     End If
                 End If
-                ProgDebugOut("______________ START RunApplication: " + Format(Now, "dd.MM.yyyy hh:mm:ss"), False)
+                ProgDebugOut("______________ START RunApplication: " + Format(Now, "dd.MM.yyyy HH:mm:ss"), False)
                 StartStopWatch2()
                 Application.EnableVisualStyles()
                 ProgDebugOut("______________frmAdressManagerRunApplication -> Application.EnableVisualStyles(): " _
@@ -145,7 +145,7 @@ Namespace Standalone
                             MsgBox(ex.InnerException.Message + vbCrLf + "StackTrace:" + vbCrLf + ex.InnerException.StackTrace + vbCrLf + "Source:" + vbCrLf + ex.InnerException.Source, MsgBoxStyle.SystemModal, "RABI Exception")
                         End If
                     End If
-                    Throw ex
+                    Throw
                 End Try
                 ' With parJustToSpeedUpLoad the form is only constructed and then dropped. This
                 ' loads its assemblies and types without showing anything, and the start
