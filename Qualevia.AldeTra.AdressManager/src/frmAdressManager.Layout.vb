@@ -330,6 +330,7 @@ Partial Public Class frmAdressManager
             End If
             TabEdit.Visible = True
         Catch ex As Exception
+            TabEdit.Visible = True
             If modDebug.IsDesignNET Then MsgBox("DPI-Anpassung Fehler", MsgBoxStyle.SystemModal)
         End Try
     End Function
@@ -433,6 +434,7 @@ Partial Public Class frmAdressManager
             PanelZusListBox.Location = New Point(3, 1)
             PanelZus.Location = New Point(PanelZusListBox.Location.X + PanelZusListBox.Width, 1)
             PanelZus.Width = MerkPanelZusWidth
+            PanelLangTextZus.Width = MerkPanelLangTextZusWidth
 
         Else
             ' Same scaling as the address panel, e.g. Value 20 gives X = -150, and PanelZus grows
