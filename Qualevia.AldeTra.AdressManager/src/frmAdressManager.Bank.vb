@@ -13,6 +13,8 @@ Partial Public Class frmAdressManager
 
 #Region "Felder"
 
+    Private oBoldRowFont As Font
+
 #Region "Funktionen"
 
 
@@ -80,8 +82,10 @@ Partial Public Class frmAdressManager
     Private Sub C1List1_FetchRowStyle(ByVal sender As Object, ByVal e As C1.Win.C1List.FetchRowStyleEventArgs) Handles cmbLand.FetchRowStyle, cmbSB_Land.FetchRowStyle, cmbZLand.FetchRowStyle
         ' Rows 0 to 2 are the home countries placed first in FillComboBox_Land.
         If e.Row < 3 Then
-            Dim oFont As Font = New Font(e.CellStyle.Font.Name, e.CellStyle.Font.Size, FontStyle.Bold)
-            e.CellStyle.Font = oFont
+            If oBoldRowFont Is Nothing OrElse oBoldRowFont.Name <> e.CellStyle.Font.Name OrElse oBoldRowFont.Size <> e.CellStyle.Font.Size Then
+                oBoldRowFont = New Font(e.CellStyle.Font.Name, e.CellStyle.Font.Size, FontStyle.Bold)
+            End If
+            e.CellStyle.Font = oBoldRowFont
         End If
     End Sub
 
@@ -310,7 +314,7 @@ Partial Public Class frmAdressManager
         ' An empty sIBAN means the calculation failed. The IBAN field is then left unchanged.
         If UcIBAN1.sIBAN = "" Then
             MsgBox("IBAN " + Trt("konnte nicht ermittelt werden") + "!",
-                   MsgBoxStyle.Question + MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, Trt("IBAN errechnen"))
+                   MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, Trt("IBAN errechnen"))
         Else
             tBox_IBAN.Text = UcIBAN1.sIBAN
         End If
@@ -336,7 +340,7 @@ Partial Public Class frmAdressManager
     Private Sub UcZIBAN1_myIBANberechnet(sender As Object, e As System.EventArgs) Handles UcZIBAN1.myIBANberechnet
         If UcZIBAN1.sIBAN = "" Then
             MsgBox("IBAN " + Trt("konnte nicht ermittelt werden") + "!",
-                   MsgBoxStyle.Question + MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, Trt("IBAN errechnen"))
+                   MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, Trt("IBAN errechnen"))
         Else
             txtZIBAN.Text = UcZIBAN1.sIBAN
         End If
