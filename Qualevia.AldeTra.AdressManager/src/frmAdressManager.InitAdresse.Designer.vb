@@ -593,7 +593,7 @@ Partial Public Class frmAdressManager
         Me.cmbLand.Location = New System.Drawing.Point(93, 175)
         Me.cmbLand.MatchEntryTimeout = CType(2000, Long)
         Me.cmbLand.MaxDropDownItems = CType(15, Short)
-        Me.cmbLand.MaxLength = 8
+        Me.cmbLand.MaxLength = 32767
         Me.cmbLand.MouseCursor = System.Windows.Forms.Cursors.Default
         Me.cmbLand.Name = "cmbLand"
         Me.cmbLand.RowDivider.Style = C1.Win.C1List.LineStyleEnum.None

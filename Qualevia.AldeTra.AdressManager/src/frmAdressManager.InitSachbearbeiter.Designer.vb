@@ -382,7 +382,7 @@ Partial Class frmAdressManager
         Me.cmbSB_Land.Location = New System.Drawing.Point(73, 173)
         Me.cmbSB_Land.MatchEntryTimeout = CType(2000, Long)
         Me.cmbSB_Land.MaxDropDownItems = CType(15, Short)
-        Me.cmbSB_Land.MaxLength = 8
+        Me.cmbSB_Land.MaxLength = 32767
         Me.cmbSB_Land.MouseCursor = System.Windows.Forms.Cursors.Default
         Me.cmbSB_Land.Name = "cmbSB_Land"
         Me.cmbSB_Land.RowDivider.Style = C1.Win.C1List.LineStyleEnum.[Single]

@@ -135,7 +135,7 @@ Partial Public Class frmAdressManager
         Me.cmbZLand.Location = New System.Drawing.Point(51, 175)
         Me.cmbZLand.MatchEntryTimeout = CType(2000,Long)
         Me.cmbZLand.MaxDropDownItems = CType(15,Short)
-        Me.cmbZLand.MaxLength = 8
+        Me.cmbZLand.MaxLength = 32767
         Me.cmbZLand.MouseCursor = System.Windows.Forms.Cursors.Default
         Me.cmbZLand.Name = "cmbZLand"
         Me.cmbZLand.RowDivider.Style = C1.Win.C1List.LineStyleEnum.[Single]
