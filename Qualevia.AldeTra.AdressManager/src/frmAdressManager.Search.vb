@@ -298,8 +298,8 @@ Partial Public Class frmAdressManager
                     MyBechFlex.TopRow = MyBechFlex.Row - 3
                 End If
             End If
-            ' A match at position 0 yields False.
-            PositioniereInFlex = Logic.Instance.BindingSourceAdrSB.Position > 0
+            ' A match at any position, including 0, yields True.
+            PositioniereInFlex = Logic.Instance.BindingSourceAdrSB.Position >= 0
         Else
             PositioniereInFlex = False
         End If
