@@ -211,6 +211,8 @@ Partial Class frmAdressManager
                 ToolStripTextBoxSuchen.Focus()
 
             Catch exfEx As Exception
+                ProgDebugOut("frmAdressManager_Activated: " & exfEx.ToString(), False)
+                MessageBox.Show(Me, exfEx.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         Else
             Try
