@@ -69,7 +69,7 @@ Partial Public Class frmAdressManager
             btnTakeExit_Qat = New RibbonButton
             ht.Add("RibbonButton_TakeExit_Qat", btnTakeExit_Qat)
             btnTakeExit_Qat.SmallImage = My.Resources.RibbonButton_TakeExit_Qat_SmallImage
-            AddHandler btnTakeExit_Qat.Click, AddressOf RibbonButton_Take_Click
+            AddHandler btnTakeExit_Qat.Click, Sub(s As Object, ev As EventArgs) RibbonButton_Take_Click(RibbonButton_TakeExit, ev)
             btnTakeExit_Qat.CanBeAddedToQat = True
             C1Ribbon1.Qat.Items.Add(btnTakeExit_Qat)
         End If

@@ -114,6 +114,9 @@ Public Class DataJobsTests
         RemoveHandler empf.PostReceive, h
         Assert.Equal({"bp_DB_Path|KALK||" & db, "bp_AddressWrapper|KALK|1|" & db, "ALLG|KALK||ADRLIST_CLOSED"}, post)
         Assert.True(f.IsDisposed)
+        f = Starte("KALK", "1")
+        Klicke(f.C1Ribbon1.Qat.Items(1)) ' the same button on the quick access toolbar
+        Assert.True(f.IsDisposed)
     End Sub
 
     <Fact>
