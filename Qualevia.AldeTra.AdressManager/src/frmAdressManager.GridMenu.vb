@@ -251,6 +251,7 @@ errExit:
         Dim KatSelector As Components.KatView.frmKatSelect
         Dim clsKatTree As New bp_AdrKatWahl.clsKatTree
 
+        If bUserVerwLeseStatus Then Exit Sub
         On Error Resume Next
         adrID = 0
         KatSelector = New Components.KatView.frmKatSelect
@@ -522,6 +523,11 @@ errHand:
     ''' </summary>
     Private Sub UpdateHeAdr(ByVal adrID As Integer)
         Try
+            If Me.InvokeRequired Then
+                Me.BeginInvoke(New Action(Of Integer)(AddressOf UpdateHeAdr), adrID)
+                Exit Sub
+            End If
+            If adrID <> Me.adrID Then Exit Sub
 
             If briteRo_LangTXT.sDateiname = "" Then
                 briteRo_LangTXT.sDateiname = My.Computer.FileSystem.GetTempFileName
@@ -533,7 +539,7 @@ errHand:
             Else
 
                 Dim aBuffer() As Byte = DAL.GetLangtext(adrID)
-                If Not aBuffer Is Nothing AndAlso aBuffer.Length >= 0 Then
+                If Not aBuffer Is Nothing AndAlso aBuffer.Length > 0 Then
                     If Not briteRo_LangTXT.MemToDoc(aBuffer) Then
                         'Langtext vermutlich vorhanden ist aber leer..?!?
                     End If
