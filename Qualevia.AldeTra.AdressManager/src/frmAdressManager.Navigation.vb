@@ -59,11 +59,12 @@ Partial Public Class frmAdressManager
         ' predefine zusAdrId to prevent unneccessary save
         Static preZusAdrId As Integer = 0
 
-        ' The save runs only while preZusAdrId is still 0. Once it has been set, later changes
-        ' skip the save until an empty list resets it to 0.
+        ' The save runs only while preZusAdrId is still 0. It is set during the save and reset
+        ' afterwards, so only a change raised while saving skips the save.
         If bZusAdrLangtextModified And preZusAdrId = 0 Then
             preZusAdrId = ZusAdrID
-            SpeicherZusLangtextIfModified()
+            SaveZusAdrLangtext(preZusAdrId)
+            preZusAdrId = 0
         End If
 
         ' Editing is possible only when at least one extra address exists and the user does not
@@ -74,15 +75,12 @@ Partial Public Class frmAdressManager
 
         If Logic.Instance.BindingSourceZusAdr.Current IsNot Nothing Then
             ZusAdrID = Logic.Instance.BindingSourceZusAdr.Current.id
-            ' The note is loaded on a separate thread, so this handler returns before the editor
-            ' content changes.
-            Dim zusAdrThread As New Threading.Thread(AddressOf UpdateHeZusAdr)
-            zusAdrThread.Start(ZusAdrID)
+            ' The note is loaded on the UI thread before this handler returns.
+            UpdateHeZusAdr(ZusAdrID)
         Else
             ' An empty list resets the marker, so the next modified note is saved again.
             preZusAdrId = 0
-            Dim zusAdrThread As New Threading.Thread(AddressOf UpdateHeZusAdr)
-            zusAdrThread.Start(0)
+            UpdateHeZusAdr(0)
         End If
         SetImages4TabEdit()
     End Sub
@@ -388,6 +386,7 @@ Partial Public Class frmAdressManager
                 ' The number comes from the DAL and is shown in the text box and also written into
                 ' the grid row.
                 newAdrNr = DAL.GetNextUnassignedAdrNr("")
+                If Err.Number <> 0 Then Exit Sub
                 TextBoxAdrNr.Text = newAdrNr.ToString
 
                 If TextBoxName1.Text Is Nothing Then
@@ -412,6 +411,7 @@ Partial Public Class frmAdressManager
 
                 End If
                 Logic.Instance.AddNewSachbearbeiter()
+                If Err.Number <> 0 Then Exit Sub
                 cmbSB_Titel.Focus()
             Case Else
         End Select
@@ -655,8 +655,10 @@ Partial Public Class frmAdressManager
 
     Private Sub cmbOrt_LostFocus(sender As Object, e As EventArgs) Handles cmbOrt.LostFocus
         Dim AdrSB_id As Integer = 0
-        AdrSB_id = Logic.Instance.BindingSourceAdrSB.Current.id
-        DAL.Instance.Pruef_SB_GleicheAdresse(AdrSB_id)
+        If Logic.Instance.BindingSourceAdrSB.Current IsNot Nothing Then
+            AdrSB_id = Logic.Instance.BindingSourceAdrSB.Current.id
+            DAL.Instance.Pruef_SB_GleicheAdresse(AdrSB_id)
+        End If
         RemoveHandler cmbOrt.RowChange, AddressOf Me.cmbOrt_RowChange
     End Sub
 

@@ -195,7 +195,17 @@ Public Class EditJobsTests
         Editor(f.PanelLangTextZus).AppendText("Anlieferung nur vormittags")
         LoeseAus(CType(f.PanelLangTextZus.Controls(0), ctrlHeHost).briteRo, "Leave")
         Assert.Contains("Anlieferung nur vormittags", Wert("SELECT Bemerkung FROM ADR WHERE ID = " & id))
+        Klicke(f.RibbonButton_ZusAdrNeu)
+        f.txtZName1.Text = "Beta Buero"
+        Logic.Instance.SaveChanges()
+        Logic.Instance.BindingSourceZusAdr.Position = 0
+        Warte()
+        Editor(f.PanelLangTextZus).AppendText(", Tor 2") ' still unsaved when the other additional address becomes current
+        Logic.Instance.BindingSourceZusAdr.Position = 1
+        Warte()
+        Assert.Contains("Tor 2", Wert("SELECT Bemerkung FROM ADR WHERE ID = " & id))
 
+        Klicke(f.RibbonButton_ZusAdrDelete)
         Klicke(f.RibbonButton_ZusAdrDelete)
         Assert.Null(Wert("SELECT ID FROM ADR WHERE TypAdrID = 1"))
         Assert.Equal(0, f.ListBoxZusAdress.Items.Count)
