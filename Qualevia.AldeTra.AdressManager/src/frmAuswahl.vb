@@ -523,7 +523,7 @@ Public Class frmAuswahl
             ' RowData starting with "P" marks a row that cannot be returned, so RetID becomes -1
             ' and the selection loop below may replace it with the first selected row that carries
             ' a real ID.
-            Dim lRow As String = .RowData(.Row).ToString
+            Dim lRow As String = If(.RowData(.Row) Is Nothing, "P", .RowData(.Row).ToString)
             If lRow.StartsWith("P") Then
                 RetID = -1
             Else
@@ -540,7 +540,7 @@ Public Class frmAuswahl
             ' the current row was "P3".
             If .SelectedRows >= 1 Then
                 For i As Integer = 0 To .SelectedRows - 1
-                    lRow = .RowData(.SelectedRow(i)).ToString
+                    lRow = If(.RowData(.SelectedRow(i)) Is Nothing, "P", .RowData(.SelectedRow(i)).ToString)
                     If Not lRow.StartsWith("P") Then
                         If RetID = -1 Then
                             RetID = CInt(lRow)
@@ -556,7 +556,7 @@ Public Class frmAuswahl
 
             Else
 
-                lRow = .RowData(.Row).ToString
+                lRow = If(.RowData(.Row) Is Nothing, "P", .RowData(.Row).ToString)
                 If lRow.StartsWith("P") Then
                     RetID = -1
                 End If
@@ -703,7 +703,7 @@ Public Class frmAuswahl
             ' Only rows with a positive RowData are deleted. The object is looked up under the key
             ' "I" plus the ID (RowData 42 gives key "I42"), so CollOfSingleDBObjects must hold
             ' that key for every deletable row.
-            If .Row > 0 AndAlso CLng(.RowData(.Row)) > 0 Then
+            If .Row > 0 AndAlso IsNumeric(.RowData(.Row)) AndAlso CLng(.RowData(.Row)) > 0 Then
                 ' Loeschen runs before the entry is removed from the collection and the grid, so
                 ' both are only changed once the delete call has returned.
                 CType(CollOfSingleDBObjects("I" & CStr(CLng(.RowData(.Row)))), SingleDBObj).Loeschen()
@@ -770,7 +770,7 @@ Public Class frmAuswahl
 
     Private Sub FlexAuswahl_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles FlexAuswahl.Enter
         ' The previous grid is remembered so FormClosing can hand the search back to it.
-        merkeClsSearchInFlexC_Flex = clsSearchInFlexC.FlexGridClassic
+        If clsSearchInFlexC.FlexGridClassic IsNot FlexAuswahl Then merkeClsSearchInFlexC_Flex = clsSearchInFlexC.FlexGridClassic
         clsSearchInFlexC.FlexGridClassic = FlexAuswahl
         clsSearchInFlexC.ClearBuffer()
         clsSearchInFlexC.FromBeginning = False
@@ -822,7 +822,7 @@ Public Class frmAuswahl
             ' handler.
             If .Col = .Cols - 1 AndAlso .Row = .Rows - 1 Then
                 ' am Ende: neue Zeile
-                If e.KeyCode = Keys.Return Then
+                If e.KeyCode = Keys.Return AndAlso bWithNeu Then
                     Call TSBNeu_Click(Nothing, Nothing)
                 End If
 
