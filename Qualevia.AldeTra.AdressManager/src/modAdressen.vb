@@ -37,7 +37,7 @@ Module modAdressen
                 If oAdrBase.LastBaseClass_LadenError Then
                     If BPDBEngine.FieldExist(strADRDBName, "ADR", "IBAN") = False Then
                         AdrKonvertierung = False
-                        MsgBox(Trt("Die Adress-Tabellen-Konvertierung ist nicht gelungen"), MsgBoxStyle.Critical + MsgBoxStyle.SystemModal + MsgBoxStyle.Question, strADRDBName)
+                        MsgBox(Trt("Die Adress-Tabellen-Konvertierung ist nicht gelungen"), MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, strADRDBName)
                     End If
                 End If
                 oAdrBase = Nothing
@@ -241,7 +241,7 @@ Module modAdressen
                 sSQL = "INSERT INTO Tree_Filter([ParentID],[KEY],[Text],[Tag],[Image]) VALUES (" & iRootID.ToString() & ",""Special"",""Mehrfach-Filter"",""+Special"",""FILTER.SPECIAL"")"
                 DatabaseWrapper.Instance.ExecuteNonSelectSQL(DbPath.GetDbPath(DbPath.DatabaseEnum.ADRConfig), sSQL)
             End If
-            sSQL = "SELECT KEY FROM Tree_Filter WHERE [KEY] ='Suchwort'"
+            sSQL = "SELECT [KEY] FROM Tree_Filter WHERE [KEY] ='Suchwort'"
             If DatabaseWrapper.Instance.ExecuteSelectSQL(DbPath.GetDbPath(DbPath.DatabaseEnum.ADRConfig), sSQL).Count <= 0 Then
                 sSQL = "INSERT INTO Tree_Filter([ParentID],[KEY],[Text],[Tag],[Image]) VALUES (" & iRootID.ToString() & ",""Suchwort"",""Filtern im Langtext"",""Suchwort;"",""FILTER.QUICK"")"
                 DatabaseWrapper.Instance.ExecuteNonSelectSQL(DbPath.GetDbPath(DbPath.DatabaseEnum.ADRConfig), sSQL)
@@ -294,9 +294,12 @@ Module modAdressen
                     IO.File.Delete(partitionDatabasePath)
                 Catch e As Exception
                     If bWithMsg Then
-                        MsgBox(Trt("Datenbank Repair fehlgeschlagen") & "!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal + MsgBoxStyle.Question)
+                        MsgBox(Trt("Datenbank Repair fehlgeschlagen") & "!", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal)
                     End If
-                    ' cleanup in calling procedure....
+                    ' cleanup of the temporary copy and the engine
+                    IO.File.Delete(temporaryFileName)
+                    Marshal.ReleaseComObject(jetEngine)
+                    jetEngine = Nothing
                     Return False
                 End Try
                 Try
@@ -325,7 +328,7 @@ Module modAdressen
                 bReturnValue = True
             End If
             ' The temporary copy is removed only on paths that reach here. The early return after
-            ' a failed delete leaves it in place.
+            ' a failed delete removes it itself.
             IO.File.Delete(temporaryFileName)
         End If
         Return bReturnValue
@@ -474,7 +477,7 @@ Module modAdressen
         v = Split(sIds, ",")
         sIds = ""
         For z As Long = LBound(v) To UBound(v)
-            ' Zero IDs are dropped. L is the count that remains and sets how many result rows are
+            ' Zero IDs are dropped. L is the count that remains and caps how many result rows are
             ' rendered.
             If CLng(v(z)) <> 0 Then
                 sIds = sIds & v(z) & ","
@@ -498,7 +501,7 @@ Module modAdressen
         End If
 
         'List buffer auswerten
-        For z As Integer = 1 To L
+        For z As Integer = 1 To CInt(Math.Min(L, allDataList.Count))
             c = 0
             Maske = xMaske
 
@@ -538,8 +541,8 @@ Module modAdressen
             End While
 
 
-            ' Records are separated by LF followed by CR.
-            sReturn = sReturn & Maske & vbLf & vbCr
+            ' Records are separated by CR followed by LF.
+            sReturn = sReturn & Maske & vbCrLf
         Next
         Clipboard.SetText(sReturn, TextDataFormat.Text)
         Exit Sub
@@ -548,7 +551,7 @@ MyErr:
         ' The failing statement is retried while sFeld2 still holds a dot, at most 49 times per
         ' record (c is reset for each record). After that a message is shown.
         If c < 50 And InStr(sFeld2, ".") > 0 Then
-            sFeld2 = Mid(sFeld, InStr(sFeld2, ".") + 1)
+            sFeld2 = Mid(sFeld2, InStr(sFeld2, ".") + 1)
             Resume
         End If
         MsgBox(Trt("Fehler beim Zugriff auf die Datenbank") & vbNewLine & "System: " & Err.Description, MsgBoxStyle.Critical)

@@ -89,9 +89,9 @@ Public Class DataJobsTests
         Arbeitsordner("[Adress-Manager\ExtendedOptions]" & vbLf & "AdrToClipMask={ADR.Name1}{13}{10}{Suchname}, {ADR.Name1}" & vbLf &
                       "SBToClipMask={SB.SB_Name} ({ADR.Suchname})")
         Adr2Clip(1, "2,1")
-        Assert.Equal("Beta Bau GmbH" & vbCrLf & "BETA, Beta Bau GmbH" & vbLf & vbCr & "Alpha Holz KG" & vbCrLf & "ALPHA, Alpha Holz KG" & vbLf & vbCr, Clipboard.GetText())
+        Assert.Equal("Beta Bau GmbH" & vbCrLf & "BETA, Beta Bau GmbH" & vbCrLf & "Alpha Holz KG" & vbCrLf & "ALPHA, Alpha Holz KG" & vbCrLf, Clipboard.GetText())
         Adr2Clip(2, "1")
-        Assert.Equal("Hans Beta (BETA)" & vbLf & vbCr, Clipboard.GetText())
+        Assert.Equal("Hans Beta (BETA)" & vbCrLf, Clipboard.GetText())
     End Sub
 
     <Fact>
