@@ -16,7 +16,11 @@ Module modProjSummen
         Dim fObj As Object
 
         ' Late-bound by ProgID, so member names are checked only at run time.
-        fObj = CreateObject("bp_BieterProj.clsBieterProj")
+        Try
+            fObj = CreateObject("bp_BieterProj.clsBieterProj")
+        Catch ex As Exception
+            fObj = Nothing
+        End Try
 
         If Not fObj Is Nothing Then
             With fObj
