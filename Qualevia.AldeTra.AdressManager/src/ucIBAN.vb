@@ -357,7 +357,7 @@ L0:
         End If
     End Sub
     Private Sub btnIBAN_MouseLeave(sender As Object, e As EventArgs) Handles btnIBAN.MouseLeave, btnIBANPruef.MouseLeave
-        ToolTip1.Hide(btnIBAN)
+        ToolTip1.Hide(DirectCast(sender, System.Windows.Forms.Control))
     End Sub
     Private Sub btnIBANPruef_MouseLeave(sender As Object, e As EventArgs) Handles btnIBAN.MouseLeave
         ToolTip1.Hide(btnIBAN)
