@@ -324,6 +324,7 @@ Public Class KatTree
         ' keeps it in edit mode until a name is typed.
         If String.IsNullOrEmpty(e.Label) Then
             e.Node.BeginEdit()
+            Exit Sub
         ElseIf bKATexistiert Then
             ' Cancelling reverts the text. The typed label is then put back so the user can
             ' correct it instead of retyping.
@@ -331,6 +332,7 @@ Public Class KatTree
             MsgBox(Trt("Kategorie bereits zugeordnet!"), MsgBoxStyle.Information, Trt("Kategorie-Zuordnung"))
             e.Node.Text = e.Label
             e.Node.BeginEdit()
+            Exit Sub
         Else
             ' Name is the key used by ContainsKey and Find in CategoryExists and InsertUnterKAT,
             ' so it must match the text.
@@ -461,6 +463,7 @@ Public Class KatTree
         If arrHaupt.Count = 0 Then
             If HauptKAT = "LB" Then
                 arrHaupt = {rootNode.Nodes.Add("LB", "LB", "HauptKategorie", "HauptKategorie")}
+                nodeLB = arrHaupt(0)
             Else
                 Exit Sub
             End If
