@@ -753,7 +753,7 @@ Friend Class DAL
 
             End If
         Catch ex As Exception When FunktionenNET.bIstEntwicklungNET()
-            MsgBox("Error: dbInsertObject" & vbCrLf & ex.Message, vbCritical Or vbQuestion Or vbSystemModal, "Entwicklung_NET")
+            MsgBox("Error: dbInsertObject" & vbCrLf & ex.Message, vbCritical Or vbSystemModal, "Entwicklung_NET")
         End Try
     End Sub
 

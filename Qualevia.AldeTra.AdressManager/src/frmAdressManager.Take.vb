@@ -257,7 +257,7 @@ Partial Public Class frmAdressManager
         If bRepair Then
             MsgBox(Trt("Datenbank Repair erfolgreich"), MsgBoxStyle.Information + MsgBoxStyle.SystemModal)
         Else
-            MsgBox(Trt("Datenbank Repair fehlgeschlagen") & "!", MsgBoxStyle.Critical Or MsgBoxStyle.Question Or MsgBoxStyle.SystemModal)
+            MsgBox(Trt("Datenbank Repair fehlgeschlagen") & "!", MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal)
         End If
         Logic.Instance.ReOpenDatabase()
         Cursor.Current = Cursors.Default

@@ -346,7 +346,7 @@ L0:
             End If
             MsgBox(Trt("Prüfung erfolgreich:") & vbLf & sIBAN & s, vbOKOnly + vbInformation + vbSystemModal, Trt("Korrektes IBAN-Format"))
         Else
-            MsgBox(Trt("Kein korrektes IBAN-Format!") & vbLf & sIBAN, vbOKOnly + vbQuestion + vbCritical + vbSystemModal, Trt("IBAN-Format"))
+            MsgBox(Trt("Kein korrektes IBAN-Format!") & vbLf & sIBAN, vbOKOnly + vbCritical + vbSystemModal, Trt("IBAN-Format"))
         End If
     End Sub
     Private Sub btnIBAN_MouseEnter(sender As Object, e As EventArgs) Handles btnIBAN.MouseEnter, btnIBANPruef.MouseEnter
