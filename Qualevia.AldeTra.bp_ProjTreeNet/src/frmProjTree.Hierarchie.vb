@@ -105,6 +105,7 @@ Partial Public Class frmProjTree
                             fensterNeuaufbau()
                             positionToNode(positionstring)
                         End If
+                        bechForm.Dispose()
                     End If
                 End If
             End If
