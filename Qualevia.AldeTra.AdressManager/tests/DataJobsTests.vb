@@ -89,9 +89,9 @@ Public Class DataJobsTests
         Arbeitsordner("[Adress-Manager\ExtendedOptions]" & vbLf & "AdrToClipMask={ADR.Name1}{13}{10}{Suchname}, {ADR.Name1}" & vbLf &
                       "SBToClipMask={SB.SB_Name} ({ADR.Suchname})")
         Adr2Clip(1, "2,1")
-        Assert.Equal("Beta Bau GmbH" & vbCrLf & "BETA, Beta Bau GmbH" & vbLf & vbCr & "Alpha Holz KG" & vbCrLf & "ALPHA, Alpha Holz KG" & vbLf & vbCr, Clipboard.GetText())
+        Assert.Equal("Beta Bau GmbH" & vbCrLf & "BETA, Beta Bau GmbH" & vbCrLf & "Alpha Holz KG" & vbCrLf & "ALPHA, Alpha Holz KG" & vbCrLf, Clipboard.GetText())
         Adr2Clip(2, "1")
-        Assert.Equal("Hans Beta (BETA)" & vbLf & vbCr, Clipboard.GetText())
+        Assert.Equal("Hans Beta (BETA)" & vbCrLf, Clipboard.GetText())
     End Sub
 
     <Fact>
@@ -113,6 +113,9 @@ Public Class DataJobsTests
         Next
         RemoveHandler empf.PostReceive, h
         Assert.Equal({"bp_DB_Path|KALK||" & db, "bp_AddressWrapper|KALK|1|" & db, "ALLG|KALK||ADRLIST_CLOSED"}, post)
+        Assert.True(f.IsDisposed)
+        f = Starte("KALK", "1")
+        Klicke(f.C1Ribbon1.Qat.Items(1)) ' the same button on the quick access toolbar
         Assert.True(f.IsDisposed)
     End Sub
 
