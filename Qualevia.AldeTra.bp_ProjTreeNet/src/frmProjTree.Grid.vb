@@ -67,8 +67,8 @@ Partial Public Class frmProjTree
                     strP_U += "FROM tblAuftrag "
                     strP_U += "ORDER BY sAufNr, nUntNr "
 
-                    ' Any error while reading the project database ends the load with a message. Orders
-                    ' added up to that point stay in the tree, and because the placeholder is
+                    ' Any error while reading the project database ends the load with a message.
+                    ' Orders added up to that point stay in the tree, and because the placeholder is
                     ' already gone, opening the node again does not retry.
                     Try
                         ' If the project file does not exist, the project keeps no children.
