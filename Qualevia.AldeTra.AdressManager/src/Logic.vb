@@ -974,6 +974,7 @@ Friend NotInheritable Class Logic
       Case ViewEnum.AddressView
         AdrSb = BindingSourceAdrSB.Current
         SB = BindingSourceSB.Current
+        If SB Is Nothing Then Exit Sub
         'Msgbox zur Abfrage, ob der SB wirklich gelöscht werden soll.....
         If MsgBox(Trt("Wollen Sie den Sachbearbeiter") & " '" & SB.SB_Name & "' " & Trt("wirklich löschen") & "?",
                   MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2 + MsgBoxStyle.SystemModal +
@@ -992,7 +993,7 @@ Friend NotInheritable Class Logic
           BindingSourceSB.RemoveCurrent()
 
           If Not ListSB Is Nothing Then
-            ListSB.RemoveAt(GetIndexOf_SB_In_ListSB(SB.SB_ID))
+            If SB.SB_ID = 0 Then ListSB.Remove(SB) Else ListSB.RemoveAt(GetIndexOf_SB_In_ListSB(SB.SB_ID))
           End If
           IDHashSet.Add(SB.SB_ID)
           ' Only SB IDs are passed; the address set stays empty.
@@ -1009,6 +1010,7 @@ Friend NotInheritable Class Logic
     Dim DeletionType As Logic.RecordDeletionTypeEnum = RecordDeletionTypeEnum.ZUSATZADRESSE
     Select Case CurrentView
       Case ViewEnum.AddressView
+        If BindingSourceZusAdr.Current Is Nothing Then Exit Sub
         AdrSb = BindingSourceZusAdr.Current
         SB = BindingSourceZusAdr.Current
         changeTrackers(2).ChangedProperties.Clear() ' there should be no changes for this object

@@ -123,6 +123,7 @@ Public Class EditJobsTests
         f.TabEdit.SelectedTab = f.TabPageSB
         Klicke(f.RibbonButton_MovePrevious_Record) ' ALPHA, without SB
         Assert.Equal("|False", f.TextBox_SB_Name.Text & "|" & f.CheckBox_SB_AktSB.Checked)
+        Klicke(f.RibbonButton_SBloeschen) ' none to delete
         LoeseAus(f.TextBox_SB_Name, "GotFocus")
         LoeseAus(f.TextBox_SB_Name)
         Klicke(f.RibbonButton_MoveNext_Record)
@@ -156,7 +157,11 @@ Public Class EditJobsTests
         Assert.Equal("0", Wert("SELECT COUNT(*) FROM SB WHERE SB_AdrID = 2"))
         Assert.Equal("0", Wert("SELECT Akt_SB_ID FROM ADR WHERE ID = 2"))
         Assert.Equal(0, f.ListBoxSB.Items.Count)
+        Klicke(f.RibbonButton_SBneu) ' deleted before it is saved
+        Antworte(Sub() Klicke(f.RibbonButton_SBloeschen), "Yes")
+        Assert.Equal(0, f.ListBoxSB.Items.Count)
         f.Close()
+        Assert.Equal("0", Wert("SELECT COUNT(*) FROM SB WHERE SB_AdrID = 2"))
     End Sub
 
     <Fact>
@@ -207,6 +212,7 @@ Public Class EditJobsTests
 
         Klicke(f.RibbonButton_ZusAdrDelete)
         Klicke(f.RibbonButton_ZusAdrDelete)
+        Klicke(f.RibbonButton_ZusAdrDelete) ' none left
         Assert.Null(Wert("SELECT ID FROM ADR WHERE TypAdrID = 1"))
         Assert.Equal(0, f.ListBoxZusAdress.Items.Count)
         f.Close()
