@@ -1226,6 +1226,7 @@ Friend NotInheritable Class Logic
     ListADDRESS = DAL.Instance.GetListADDRESS
     'Sichten Variable definieren (damit die Sichten Aktualisiert werden)
     SetCurrentView(Logic.ViewEnum.AddressView)
+    _CurrentView = Logic.ViewEnum.AddressView
 
     GlobalUpdateFlag = False
   End Sub
@@ -1241,6 +1242,7 @@ Friend NotInheritable Class Logic
     If LastFilterArgs Is Nothing Then
       'Sichten Variable definieren (damit die Sichten Aktualisiert werden)
       SetCurrentView(Logic.ViewEnum.AddressView)
+      _CurrentView = Logic.ViewEnum.AddressView
 
     Else
       ' Reapplies the last filter on the freshly loaded data.

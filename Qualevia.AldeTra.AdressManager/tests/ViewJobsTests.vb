@@ -45,6 +45,9 @@ Public Class ViewJobsTests
         Klicke(f.RibbonToggleButton_SBview)
         Assert.Equal({"2", "AdressManager_ViewSachbearbeiter", "Hans Beta"}, {f.ViewMode, f.MyBechFlex.BechFLEXname, CStr(f.MyBechFlex(1, "SB_Name"))})
         Assert.Equal(2, f.MyBechFlex.Rows.Count)
+        Klicke(f.RibbonButton_Aktualisieren) ' reopens in the address view
+        Klicke(f.RibbonToggleButton_AnsichtSB) ' the menu's twin of the view button, not pressed
+        Assert.Equal(2, f.MyBechFlex.Rows.Count)
         Klicke(f.RibbonToggleButton_COMPLETEview)
         Assert.Equal({"3", "AdressManager_ViewAdrSB"}, {f.ViewMode, f.MyBechFlex.BechFLEXname})
         Assert.Equal(3, f.MyBechFlex.Rows.Count)
