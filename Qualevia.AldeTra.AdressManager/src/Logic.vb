@@ -1367,7 +1367,7 @@ Friend NotInheritable Class Logic
     End If
 
     ' A Tag on the dialog overrides the structure file from the ini path.
-    If cdObject.Tag <> "" Then
+    If cdObject IsNot Nothing AndAlso cdObject.Tag <> "" Then
       SourceDBStructureFile = cdObject.Tag
     Else
       'Database Pfad Adrstruk aus Init-Datei holen
@@ -1377,6 +1377,10 @@ Friend NotInheritable Class Logic
     ' The empty structure file is copied first; the selected records are then copied into that
     ' copy.
     FunktionenNET.UFileCopyNET(SourceDBStructureFile, parTargetPath, lErrorCode, True, False, True, False, False)
+    If lErrorCode <> 0 Then
+      CreateNewAdrDatabase = False
+      Exit Function
+    End If
 
     SourcePath = DbPath.GetDbPath(DbPath.DatabaseEnum.ADR)
     DAL.Instance.CopySelectdedDataIntoDB(parIDList, parTargetPath, SourcePath, lCopyErrorCode)

@@ -310,7 +310,7 @@ Partial Public Class frmAdressManager
                     strIDList = Logic.Instance.MakeIDListAdressen_with_Sep(MyBechFlex.Rows.Selected, False, ",")
                 End If
             End If
-            Call Logic.Instance.CreateNewAdrDatabase(strDBneu, clsSave, strIDList)
+            If Not Logic.Instance.CreateNewAdrDatabase(strDBneu, clsSave, strIDList) Then strDBneu = ""
 
         End Using
 

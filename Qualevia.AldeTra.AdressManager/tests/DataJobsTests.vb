@@ -63,8 +63,9 @@ Public Class DataJobsTests
 
     <Fact>
     Public Sub KopieBehaeltSbKategorieZusatzadresseUndLangtexteUndGibtEinerVorhandenenAdrNrDieNaechste()
-        Dim db As String = Arbeitsordner()
+        Dim db As String = Arbeitsordner("STRUKTUREN=.")
         Dim ziel As String = LeereDatenbank(db)
+        IO.File.Copy(ziel, IO.Path.Combine(IO.Path.GetDirectoryName(db), "ADRSTRUK.BP3DB"))
         Dim lt As Func(Of String, Byte()) = Function(s) Text.Encoding.GetEncoding(28591).GetBytes("{\rtf1 " & s & "}")
         BPDBEngine.SetUpNonSELECT(ziel, "INSERT INTO ADR (ID, AdrNr, Suchname, Name1) VALUES (40000, 2, 'OMEGA', 'Omega Bau')")
         BPDBEngine.SetUpNonSELECT(db, "UPDATE ADR SET Bemerkung = @p0 WHERE ID = 1", lt("Beta"))
@@ -78,6 +79,10 @@ Public Class DataJobsTests
         Assert.Equal({"40001|Hans Beta"}, Zeilen(ziel, "SELECT ADR.ID, SB.SB_Name FROM ADR INNER JOIN SB ON ADR.Akt_SB_ID = SB.SB_ID AND ADR.ID = SB.SB_AdrID"))
         Assert.Equal({"40001|Bieter"}, Zeilen(ziel, "SELECT KAT_AdrID, KAT_HauptKategorie FROM KAT"))
         Assert.Equal({"{\rtf1 Beta}", "", "{\rtf1 Lager}"}, Zeilen(db, "SELECT Bemerkung FROM ADR ORDER BY ID"))
+        Dim neuDb As String = IO.Path.ChangeExtension(db, "NEU.BP3AD")
+        Assert.True(Logic.Instance.CreateNewAdrDatabase(neuDb, Nothing, "2")) ' without a dialog: the structure file, then ALPHA
+        Assert.Equal({"ALPHA"}, Zeilen(neuDb, "SELECT Suchname FROM ADR"))
+        Assert.False(Logic.Instance.CreateNewAdrDatabase(db & ".fehlt/NEU.BP3AD", Nothing, "2")) ' the file copy fails
         Assert.Equal(db, DbPath.GetDbPath(DbPath.DatabaseEnum.ADR))
         DbPath.ChangeDbPath(DbPath.DatabaseEnum.ADR, ziel)
         DAL.Instance.CopySelectdedDataIntoDB("", ziel, db, neu) ' all: the file copy alone, nothing to add
