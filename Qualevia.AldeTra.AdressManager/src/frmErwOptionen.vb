@@ -129,12 +129,14 @@ Public Class frmErwOptionen
             Call SaveDataMoreThan254Zeichen(True, sAdrToClipMask)
         Else
             Bechwin_Schreiben(sRegKey, "AdrToClipMask", sAdrToClipMask)
+            Bechwin_Schreiben(sRegKey, "AdrToClipMask2", "")
         End If
 
         If Len(sSBToClipMask) > 254 Then
             Call SaveDataMoreThan254Zeichen(False, sSBToClipMask)
         Else
             Bechwin_Schreiben(sRegKey, "SBToClipMask", sSBToClipMask)
+            Bechwin_Schreiben(sRegKey, "SBToClipMask2", "")
         End If
 
 
@@ -214,6 +216,9 @@ Public Class frmErwOptionen
             End If
 
         Loop
+        ' An empty piece after the last one ends the mask, so pieces of a longer earlier mask are
+        ' not read back.
+        Bechwin_Schreiben(sRegKey, sINI_Key & (iCount + 1), "")
 
     End Sub
 
@@ -459,6 +464,7 @@ Public Class frmErwOptionen
 
         Dim bSaveData As New DataObject
 
+        If lstAdrFields.SelectedItem Is Nothing Then Exit Sub
         bSaveData.SetData(lstAdrFields.SelectedItem.ToString)
         lstAdrFields.DoDragDrop(bSaveData, DragDropEffects.Copy)
 

@@ -191,7 +191,7 @@ Public Class ViewJobsTests
 
     <Fact>
     Public Sub ErweiterteOptionenSchreibenIniUndZusatzfeldnamenUndDasFensterZeigtSie()
-        Arbeitsordner()
+        Arbeitsordner("[Adress-Manager\ExtendedOptions]" & vbLf & "AdrToClipMask={ADR.Name1}" & vbLf & "AdrToClipMask2={ADR.Strasse}") ' a longer mask in two pieces
         Dim f As frmAdressManager = Starte()
         MitDialog(Sub() Klicke(f.RibbonButton_ErweiterteOptionen),
                   Sub(d)
@@ -211,6 +211,7 @@ Public Class ViewJobsTests
         Dim ini As String = IO.File.ReadAllText(Environ("ALDETRA_INI"))
         Assert.Contains("ZusatzSpaltenZeigen=True", ini)
         Assert.Contains("AdrToClipMask={ADR.Name1}{13}{10}{ADR.Ort}", ini)
+        Assert.DoesNotContain("{ADR.Strasse}", ini)
         Assert.Contains("SBToClipMask={SB.SB_Name}", ini)
         Assert.Contains("DefaultFieldForSearchName=2", ini)
         f.Close()
