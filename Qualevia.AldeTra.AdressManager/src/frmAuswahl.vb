@@ -507,6 +507,7 @@ Public Class frmAuswahl
         RetID = 0
         ' RetID 0 and an empty RetIDs mean nothing was chosen.
         RetIDs = ""
+        bOk = False
         Me.Close()
     End Sub
 

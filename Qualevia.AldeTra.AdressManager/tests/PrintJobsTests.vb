@@ -211,7 +211,7 @@ Public Class PrintJobsTests
 
     <Fact>
     Public Sub AuswahlGibtDieIDsDerMarkiertenAdressenZurueck()
-        Dim adr = Function(id As Integer, s As String) New Hashtable From {{"ID", id}, {"ADRSUCHNAME", s}, {"BEZEICHNUNG", ""}, {"NAME1", s & " GmbH"}, {"NAME2", ""},
+        Dim adr = Function(id As Object, s As String) New Hashtable From {{"ID", id}, {"ADRSUCHNAME", s}, {"BEZEICHNUNG", ""}, {"NAME1", s & " GmbH"}, {"NAME2", ""},
                                                                           {"STRASSE", ""}, {"PLZ", ""}, {"TELEFON2", ""}, {"TELEFAX", ""}, {"MOBIL", ""}, {"EMAIL", ""}}
         Using f As New frmAuswahl With {.typeOfObjects = GetType(CustomBusinessObjects.IADDRESS), .CollOfHashtable = New List(Of Hashtable) From {adr(7, "ALPHA"), adr(9, "BETA")},
                                         .bWithMultilineSelect = True, .lIDToPositionTo = 9}
@@ -222,6 +222,11 @@ Public Class PrintJobsTests
             f.FlexAuswahl.IsSelected(2) = True
             f.TSBOk.PerformClick()
             Assert.Equal({"9", "7,9", "True"}, {CStr(f.RetID), f.RetIDs, CStr(f.bOk)})
+        End Using
+        Using f As New frmAuswahl With {.typeOfObjects = GetType(CustomBusinessObjects.IADDRESS), .CollOfHashtable = New List(Of Hashtable) From {adr("P3", "PROJEKT")}}
+            f.Show()
+            f.TSBOk.PerformClick() ' no row with an ID: a cancel
+            Assert.Equal({"0", "False"}, {CStr(f.RetID), CStr(f.bOk)})
         End Using
     End Sub
 End Class
