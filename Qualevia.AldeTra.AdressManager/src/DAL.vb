@@ -789,7 +789,9 @@ Friend Class DAL
                 isStringOrDateTime = False
             End If
 
-            sb.Append(SetupSqlQuotes(objProp.GetValue(obj, Nothing).ToString))
+            If objProp.GetValue(obj, Nothing) IsNot Nothing Then
+                sb.Append(SetupSqlQuotes(objProp.GetValue(obj, Nothing).ToString))
+            End If
 
 
             If isStringOrDateTime Then

@@ -1396,7 +1396,7 @@ Friend NotInheritable Class Logic
     For Each adr As cBaseADR In locADRColl
 
       Dim adrnr As String = adr.AdrNr.ToString
-      Dim Suchname As String = adr.Suchname.ToString
+      Dim Suchname As String = If(adr.Suchname Is Nothing, "", adr.Suchname.ToString)
 
       ' True if any record matches the AdrNr or the Suchname.
       If locADNR = adrnr Or locSuchname = Suchname Then

@@ -94,7 +94,7 @@ Friend Class MultiSortEnhancedBindingList(Of T)
 
             Return sortedSequence
         Else
-            Return sequence
+            Return sequence.OrderBy(Function(x) 0) ' no keys: an ordered sequence in the order as it is
         End If
     End Function
 End Class
